@@ -1,0 +1,23 @@
+using System;
+
+
+namespace RaltaDex.DAL
+{
+    internal class XParamDateTime : XParam
+    {
+        private readonly DateTime? _value;
+
+        public XParamDateTime(string name, DateTime? value, bool isNullable) : base(name, isNullable)
+        {
+            this._value = value;
+        }
+        public XParamDateTime(string name, DateTime? value) : this(name, value, false) { }
+
+        public override string ValueToDBString()
+        {
+            if (_isNullable && _value == null) return ("NULL");
+            else return ("'" + _value.Value.ToString("yyyyMMdd HH:mm:ss", DBHelper.DBDATETIMEFORMAT) + "'");
+        }
+
+    }
+}
