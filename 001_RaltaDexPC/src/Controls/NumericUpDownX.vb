@@ -1,0 +1,102 @@
+Namespace Controls
+    ''' <summary>
+    ''' A NumericUpDown whose Value can be empty (Nothing) when IsNullable is set. When the setting
+    ''' is on, the up and down arrow keys leave the value alone.
+    ''' </summary>
+    Public Class NumericUpDownX
+        Inherits NumericUpDown
+
+        Private _isNullable As Boolean
+        Private _isNull As Boolean
+
+        Public Property IsNullable As Boolean
+            Get
+                Return _isNullable
+            End Get
+            Set(ByVal value As Boolean)
+                _isNullable = value
+                If Not value AndAlso _isNull Then
+                    _isNull = False
+                    Me.UpdateEditText()
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Shadows the base Value: Nothing when the field is empty. Setting Nothing on a field that
+        ''' is not nullable keeps its value.
+        ''' </summary>
+        Public Shadows Property Value As Decimal?
+            Get
+                If _isNull Then Return Nothing
+                Return MyBase.Value
+            End Get
+            Set(ByVal value As Decimal?)
+                If value.HasValue Then
+                    Dim wasNull As Boolean = _isNull
+                    _isNull = False
+                    If MyBase.Value = value.Value Then
+                        Me.UpdateEditText()
+                        If wasNull Then Me.OnValueChanged(EventArgs.Empty)
+                    Else
+                        MyBase.Value = value.Value
+                    End If
+                ElseIf _isNullable AndAlso Not _isNull Then
+                    _isNull = True
+                    Me.UpdateEditText()
+                    Me.OnValueChanged(EventArgs.Empty)
+                End If
+            End Set
+        End Property
+
+        Protected Overrides Sub UpdateEditText()
+            If _isNull Then
+                Me.Text = String.Empty
+            Else
+                MyBase.UpdateEditText()
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' An emptied nullable field becomes Nothing; typed text gives the field a value again.
+        ''' </summary>
+        Protected Overrides Sub ValidateEditText()
+            If _isNullable AndAlso Me.Text.Trim().Length = 0 Then
+                Me.Value = Nothing
+            ElseIf _isNull Then
+                Dim typed As Decimal
+                If Decimal.TryParse(Me.Text, typed) Then
+                    Me.Value = Math.Max(Me.Minimum, Math.Min(Me.Maximum, typed))
+                Else
+                    Me.UpdateEditText()
+                End If
+            Else
+                MyBase.ValidateEditText()
+            End If
+        End Sub
+
+        Public Overrides Sub UpButton()
+            If _isNull Then
+                Me.Value = Me.Minimum
+            Else
+                MyBase.UpButton()
+            End If
+        End Sub
+
+        Public Overrides Sub DownButton()
+            If _isNull Then
+                Me.Value = Me.Minimum
+            Else
+                MyBase.DownButton()
+            End If
+        End Sub
+
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+            If (keyData = Keys.Up OrElse keyData = Keys.Down) AndAlso Program.AppSettings.DisableDefaultUpDownBehaviour Then
+                Return True
+            End If
+            Return MyBase.ProcessCmdKey(msg, keyData)
+        End Function
+
+    End Class
+End Namespace

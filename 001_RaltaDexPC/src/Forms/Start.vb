@@ -1,0 +1,46 @@
+Namespace Forms
+    ''' <summary>
+    ''' The program's main window: one button for each part of the program.
+    ''' </summary>
+    Public Class Start
+        Inherits Controls.FormX
+
+        Private ReadOnly _buttons As New FlowLayoutPanel()
+
+        Public Sub New()
+            Me.Text = "RaltaDex"
+            Me.ClientSize = New Size(600, 420)
+            Me.StartPosition = FormStartPosition.CenterScreen
+            _buttons.Dock = DockStyle.Fill
+            _buttons.Padding = New Padding(12)
+            Me.Controls.Add(_buttons)
+            Dim title As New PictureBox()
+            title.Image = Properties.Resources.Mobile_GrandTitle
+            title.SizeMode = PictureBoxSizeMode.CenterImage
+            title.Dock = DockStyle.Top
+            title.Height = 80
+            Me.Controls.Add(title)
+        End Sub
+
+        ''' <summary>
+        ''' Adds the button that opens one part of the program.
+        ''' </summary>
+        Private Sub AddButton(ByVal text As String, ByVal image As Image, ByVal onClick As EventHandler)
+            Dim button As New Button()
+            button.Text = text
+            button.Image = image
+            button.TextImageRelation = TextImageRelation.ImageAboveText
+            button.Size = New Size(180, 110)
+            AddHandler button.Click, onClick
+            _buttons.Controls.Add(button)
+        End Sub
+
+        ''' <summary>
+        ''' Opens the help page of a topic ("AC", "IA", "NS" or "Start").
+        ''' </summary>
+        Public Shared Sub ShowHelp(ByVal topic As String)
+            Throw New NotImplementedException("Help pages and the About dialog")
+        End Sub
+
+    End Class
+End Namespace
