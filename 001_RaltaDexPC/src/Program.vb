@@ -15,6 +15,8 @@ Public Class Program
     Public Shared Sub Main()
         AppSettings = Config.Load()
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(AppSettings.Language)
+        BLL.Database.CacheReferenceData = AppSettings.EnableRefDataCaching
+        BLL.Database.Open(IO.Path.Combine(Application.StartupPath, "RaltaDex.db"))
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
         Application.Run(New Forms.Start())

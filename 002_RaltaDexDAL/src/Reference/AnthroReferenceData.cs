@@ -25,7 +25,7 @@ namespace RaltaDex.DAL.Reference
             {
                 case 0: table = _STDTABLE_WEIGHT4AGE; break; // Weight for Age
                 case 1: table = _STDTABLE_HEIGHT4AGE; break; // Height for Age
-                case 3: table = _STDTABLE_BMI4AGE; break; // BMI for Age
+                case 2: table = _STDTABLE_BMI4AGE; break; // BMI for Age
                 default:
                     throw new ArgumentException("The indicator is unknown.");
             }
@@ -53,7 +53,7 @@ namespace RaltaDex.DAL.Reference
             {
                 case 0: table = _REFTABLE_WEIGHT4AGE; break; // Weight for Age
                 case 1: table = _REFTABLE_HEIGHT4AGE; break; // Height for Age
-                case 3: table = _REFTABLE_BMI4AGE; break; // BMI for Age
+                case 2: table = _REFTABLE_BMI4AGE; break; // BMI for Age
                 default:
                     throw new ArgumentException("The indicator is unknown.");
             }

@@ -1,0 +1,20 @@
+using RaltaDex.DAL;
+
+namespace RaltaDex.BLL
+{
+    /// <summary>
+    /// The program's database, opened once at start; every business class reads and writes it.
+    /// </summary>
+    public static class Database
+    {
+        /// <summary>
+        /// When true, reference data (growth tables, countries, lists) read once is kept in memory.
+        /// </summary>
+        public static bool CacheReferenceData { get; set; }
+
+        public static void Open(string fileName)
+        {
+            DBHelper.Init(fileName, string.Empty, 256);
+        }
+    }
+}
