@@ -10,7 +10,8 @@ status=0
 for t in tests/RaltaDexDAL.Tests/bin/Debug/net48/RaltaDexDAL.Tests.dll tests/RaltaDexPC.Tests/bin/Debug/net48/RaltaDexPC.Tests.dll; do
     xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$t" -noshadow -parallel none | tee /tmp/xunit.out || status=1
     total=$(grep -oP 'Total: \K[0-9]+' /tmp/xunit.out | tail -1); failed=$(grep -oP 'Failed: \K[0-9]+' /tmp/xunit.out | tail -1)
-    passed_all=$((${passed_all:-0} + ${total:-0} - ${failed:-0})); failed_all=$((${failed_all:-0} + ${failed:-1}))
+    [ -z "$total" ] && failed=1
+    passed_all=$((${passed_all:-0} + ${total:-0} - ${failed:-0})); failed_all=$((${failed_all:-0} + ${failed:-0}))
 done
 echo "${passed_all} passed, ${failed_all} failed"
 exit $status
