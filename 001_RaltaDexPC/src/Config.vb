@@ -21,6 +21,8 @@ Public Class Config
     ''' <summary>Bit mask: 1 country, 2 state, 4 province, 8 district.</summary>
     Public Property AddressLists As Integer = 0
     Public Property IAAutoID As Boolean = True
+    ''' <summary>The additional variables of a new visit.</summary>
+    Public Property IAAdditionalDataTemplate As List(Of BLL.Core.Data.VariableDescriptor) = New List(Of BLL.Core.Data.VariableDescriptor)()
 
     ''' <summary>
     ''' The settings file; its folder is the user's application-data folder.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Helpers shared by the forms: message boxes and text conversions.
+''' Helpers shared by the forms: message boxes, text conversions, additional-data editors and import messages.
 ''' </summary>
 Public Class Utils
 
@@ -34,5 +34,43 @@ Public Class Utils
     Public Shared Function GetLocalizedAgeFromMonths(ByVal months As Integer) As String
         Return String.Format(Resources.Texts._Label_Age_Year, months \ 12) & " " & String.Format(Resources.Texts._Label_Age_Month, months Mod 12)
     End Function
+
+    Public Shared Function GetLocalizedIndicatorName(ByVal ind As BLL.Indicator) As String
+        Select Case ind
+            Case BLL.Indicator.WeightForAge
+                Return Resources.Texts._Label_W4A
+            Case BLL.Indicator.HeightForAge
+                Return Resources.Texts._Label_LH4A
+            Case Else
+                Return Resources.Texts._Label_BMI4A
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Adds one editor per additional variable to the panel; the links returned go to SaveAddDataFromControls.
+    ''' </summary>
+    Public Shared Function CreateAddDataControls(ByVal container As Panel, ByVal data As BLL.Core.Data.AdditionalData) As Dictionary(Of BLL.Core.Data.Variable, Control)
+        Throw New NotImplementedException("Nutritional survey (NS): surveys and their records")
+    End Function
+
+    Public Shared Sub SaveAddDataFromControls(ByVal links As Dictionary(Of BLL.Core.Data.Variable, Control))
+        Throw New NotImplementedException("Nutritional survey (NS): surveys and their records")
+    End Sub
+
+    Public Shared Sub DisplayImportError(ByVal fileName As String, ByVal ex As BLL.Tools.ImportExport.ImportException)
+        Throw New NotImplementedException("NS import and export of surveys")
+    End Sub
+
+    Public Shared Sub DisplayImportWarningRows(ByVal fileName As String, ByVal errors As BLL.Tools.ImportExport.ImportFieldError())
+        Throw New NotImplementedException("NS import and export of surveys")
+    End Sub
+
+    Public Shared Sub DisplayImportWarningFields(ByVal fileName As String)
+        Throw New NotImplementedException("NS import and export of surveys")
+    End Sub
+
+    Public Shared Sub OpenExcel(ByVal fileName As String)
+        Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
+    End Sub
 
 End Class

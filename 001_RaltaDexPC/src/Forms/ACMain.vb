@@ -183,7 +183,7 @@ Public Partial Class ACMain
     End Sub
 
     Private Sub indicatorDisplayPanel_GraphButtonClickedH4A(ByVal sender As Object, ByVal e As EventArgs)
-        Dim g As New GraphDialog(New AnthropometricResult() {_anthroRes}, 0, Indicator.HeightLengthForAge)
+        Dim g As New GraphDialog(New AnthropometricResult() {_anthroRes}, 0, Indicator.HeightForAge)
         g.ShowDialog()
     End Sub
 

@@ -72,7 +72,7 @@ Namespace Forms
             ' stops the chart from opening.
             If Not Me.SaveVisit Then Exit Sub
 
-            Dim gd As New GraphDialog(_currentChild, _currentVisit, BLL.Indicator.WHZ)
+            Dim gd As New GraphDialog(_currentChild, _currentVisit, BLL.Indicator.BMIForAge)
             gd.ShowDialog()
         End Sub
 

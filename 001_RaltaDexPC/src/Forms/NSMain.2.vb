@@ -20,27 +20,6 @@ Namespace Forms
 
 #Region "Fields"
 
-        ''' <summary>
-        ''' The ## placeholders are replaced with localized texts before use. The two tabs after the
-        ''' age label leave room for the years and months columns.
-        ''' </summary>
-        Private Const _STDREPORT_HEADER1 As String = "##AGEGROUPS##" & vbTab & vbTab & "##N##" & vbTab & "##INDICATOR## (%)"
-        Private Const _STDREPORT_HEADER2 As String = "##YEARS##" & vbTab & "##MONTHS##" & vbTab & vbTab & "% < -3##SD##" & vbTab & "##95CI##" & vbTab & "% < -2##SD##" & vbTab & "##95CI##" & vbTab & "% > +1##SD##" & vbTab & "##95CI##" & vbTab & "% > +2##SD##" & vbTab & "##95CI##" & vbTab & "% > +3##SD##" & vbTab & "##95CI##" & vbTab & "##MEAN##" & vbTab & "##SD##"
-        ''' <summary>
-        ''' Leaves out the +1, +2 and +3 SD columns. It is used for the weight and height tables,
-        ''' while BMI uses the full header.
-        ''' </summary>
-        Private Const _STDREPORT_HEADER2LIMITED As String = "##YEARS##" & vbTab & "##MONTHS##" & vbTab & vbTab & "% < -3##SD##" & vbTab & "##95CI##" & vbTab & "% < -2##SD##" & vbTab & "##95CI##" & vbTab & "##MEAN##" & vbTab & "##SD##"
-
-        Private Const _GDBREPORT_BLOCKHEADER1 As String = "##AGEGROUPS##" & vbTab & vbTab & "##N##" & vbTab & "##W4A##** (%)" & vbTab & vbTab & vbTab & vbTab & "##H4A## (%)" & vbTab & vbTab & vbTab & vbTab & "##BMI4A##"
-        Private Const _GDBREPORT_BLOCKHEADER2 As String = "##YEARS##" & vbTab & "##MONTHS##" & vbTab & vbTab & "% < -3##SD##" & vbTab & "% < -2##SD##" & vbTab & "##MEAN##" & vbTab & "##SD##" & vbTab & "% < -3##SD##" & vbTab & "% < -2##SD##" & vbTab & "##MEAN##" & vbTab & "##SD##" & vbTab & "% < -3##SD##" & vbTab & "% < -2##SD##" & vbTab & "% < +1##SD##" & vbTab & "% < +2##SD##" & vbTab & "% < +3##SD##" & vbTab & "##MEAN##" & vbTab & "##SD##" & vbTab
-        ''' <summary>
-        ''' Holds 18 fields: age labels {0} and {1}, N {2}, four W4A columns {3}-{6}, four height
-        ''' columns {7}-{10} and seven BMI columns {11}-{17}. Every AppendFormat call with this line
-        ''' must pass all 18.
-        ''' </summary>
-        Private Const _GDBREPORT_BLOCKLINE As String = "{0}" & vbTab & "{1}" & vbTab & "{2}" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbTab & "{9}" & vbTab & "{10}" & vbTab & "{11}" & vbTab & "{12}" & vbTab & "{13}" & vbTab & "{14}" & vbTab & "{15}" & vbTab & "{16}" & vbTab & "{17}" & vbTab & vbCrLf
-
 
 #End Region
 
@@ -114,17 +93,17 @@ Namespace Forms
                 ' The "**" points the weight-for-age label to the footnote written at the end.
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_W4A & "**"))
                 sb.AppendLine(reportHeader2Section2)
-                sb.Append(GetReportForIndicator(Indicator.W4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.WeightForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_LH4A))
                 sb.AppendLine(reportHeader2Section2)
-                sb.Append(GetReportForIndicator(Indicator.LH4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.HeightForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_BMI4A))
                 sb.AppendLine(reportHeader2)
-                sb.Append(GetReportForIndicator(Indicator.BMI4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.BMIForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 ' Section 2
@@ -134,17 +113,17 @@ Namespace Forms
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_W4A & "**"))
                 sb.AppendLine(reportHeader2Section2)
-                sb.Append(GetReportForIndicator(Indicator.W4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.WeightForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_LH4A))
                 sb.AppendLine(reportHeader2Section2)
-                sb.Append(GetReportForIndicator(Indicator.LH4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.HeightForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_BMI4A))
                 sb.AppendLine(reportHeader2)
-                sb.Append(GetReportForIndicator(Indicator.BMI4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.BMIForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 ' Section 3
@@ -154,17 +133,17 @@ Namespace Forms
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_W4A & "**"))
                 sb.AppendLine(reportHeader2Section2)
-                sb.Append(GetReportForIndicator(Indicator.W4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.WeightForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_LH4A))
                 sb.AppendLine(reportHeader2Section2)
-                sb.Append(GetReportForIndicator(Indicator.LH4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.HeightForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Reports_AgeGroups).Replace("##INDICATOR##", Resources.Texts._Label_BMI4A))
                 sb.AppendLine(reportHeader2)
-                sb.Append(GetReportForIndicator(Indicator.BMI4A, aType, reportGender, False, improvedClusterAnalysis))
+                sb.Append(GetReportForIndicator(Indicator.BMIForAge, aType, reportGender, False, improvedClusterAnalysis))
                 sb.AppendLine()
 
                 ' With improved cluster analysis, the cluster section is left out and the two
@@ -178,17 +157,17 @@ Namespace Forms
                     sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Label_Cluster).Replace("##INDICATOR##", Resources.Texts._Label_W4A & "**"))
                     sb.AppendLine(reportHeader2LimitedSection4)
                     ' Cluster tables always run with improved cluster analysis off.
-                    sb.Append(GetReportForIndicator(Indicator.W4A, aType, reportGender, True, False))
+                    sb.Append(GetReportForIndicator(Indicator.WeightForAge, aType, reportGender, True, False))
                     sb.AppendLine()
 
                     sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Label_Cluster).Replace("##INDICATOR##", Resources.Texts._Label_LH4A))
                     sb.AppendLine(reportHeader2LimitedSection4)
-                    sb.Append(GetReportForIndicator(Indicator.LH4A, aType, reportGender, True, False))
+                    sb.Append(GetReportForIndicator(Indicator.HeightForAge, aType, reportGender, True, False))
                     sb.AppendLine()
 
                     sb.AppendLine(reportHeader1.Replace("##AGEGROUPS##", Resources.Texts._Label_Cluster).Replace("##INDICATOR##", Resources.Texts._Label_BMI4A))
                     sb.AppendLine(reportHeader2Section4)
-                    sb.Append(GetReportForIndicator(Indicator.BMI4A, aType, reportGender, True, False))
+                    sb.Append(GetReportForIndicator(Indicator.BMIForAge, aType, reportGender, True, False))
                     sb.AppendLine()
                 End If
 

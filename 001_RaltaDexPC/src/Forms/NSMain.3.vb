@@ -47,7 +47,7 @@ Namespace Forms
                     Next i
                     ' For Weight the total row carries only labels and seven empty cells, not
                     ' figures.
-                    If ind = Indicator.Weight Then
+                    If ind = Indicator.WeightForAge Then
                         strBuild.AppendFormat("{0}" & vbTab & "{1}" & vbTab & "{2}" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbCrLf, _
                         String.Format("{0} ({1}-{2})", Resources.Texts._Reports_Total, _currentSurvey.Options.AgeGroups(ageGroup) \ 12, _currentSurvey.Options.AgeGroups(_currentSurvey.Options.AgeGroups.Length - 1) \ 12), _
                         String.Format("({0}-{1})", _currentSurvey.Options.AgeGroups(ageGroup), _currentSurvey.Options.AgeGroups(_currentSurvey.Options.AgeGroups.Length - 1)) _
@@ -134,7 +134,7 @@ Namespace Forms
 
                     ' A group with no children, or a Weight group starting below 11 or above 108
                     ' months, gets a row with only its label, its range and one empty cell.
-                    If t.PopCount = 0 OrElse (ind = Indicator.Weight AndAlso (ageStartMonths < (11 * 1 + 0) OrElse ageStartMonths > (10 * 10 + 8))) Then
+                    If t.PopCount = 0 OrElse (ind = Indicator.WeightForAge AndAlso (ageStartMonths < (11 * 1 + 0) OrElse ageStartMonths > (10 * 10 + 8))) Then
                         ' The last group (index Length - 2) includes its upper boundary, and every
                         ' other group stops one month before the next one starts. For AgeGroups
                         ' {6, 18, 30} this gives 6-17 and 18-30, and the integer division by 12
@@ -181,7 +181,7 @@ Namespace Forms
                 Dim ageMonthsStart As Integer = _currentSurvey.Options.AgeGroups(i3)
 
                 If Not byCluster Then
-                    If t.PopCount = 0 OrElse (ind = Indicator.Weight AndAlso (ageMonthsStart < (11 * 1 + 0) OrElse ageMonthsStart > (10 * 10 + 8))) Then
+                    If t.PopCount = 0 OrElse (ind = Indicator.WeightForAge AndAlso (ageMonthsStart < (11 * 1 + 0) OrElse ageMonthsStart > (10 * 10 + 8))) Then
                         strBuild.AppendFormat("{0}" & vbTab & "({1}-{2})" & vbTab & "{3}" & vbCrLf, _
                         _currentSurvey.Options.AgeGroups(i3) \ 12, _
                         _currentSurvey.Options.AgeGroups(i3), If(i3 = _currentSurvey.Options.AgeGroups.Length - 2, _currentSurvey.Options.AgeGroups(i3 + 1), _currentSurvey.Options.AgeGroups(i3 + 1) - 1), _

@@ -427,11 +427,11 @@ Namespace Forms
 				Me.saveFileDialog.FileName = "NS survey(s)"
 				' With nothing checked, no dialog is shown and the export quietly does nothing.
 				If surveysToExport.Count > 0 AndAlso _
-				  Me.saveFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+				  Me.saveFileDialog.ShowDialog() = DialogResult.OK Then
 
 					' ask whether it is needed to include the results of analysis
 					Dim includeResults As Boolean = (Utils.ShowQuestionBox( _
-					  Resources.Texts._Msg_ExportIncludeResults) = Windows.Forms.DialogResult.Yes)
+					  Resources.Texts._Msg_ExportIncludeResults) = DialogResult.Yes)
 
 					Using New WaitNotice(Me, Resources.Texts._Msg_ExportSurveys)
 
@@ -518,7 +518,7 @@ Namespace Forms
 		Private Sub tsbSurveyDelete_Click(ByVal sender As Object, ByVal e As EventArgs)
 
 			'Ask for confirmation
-			If Utils.ShowQuestionBox(Resources.Texts.NSMain_DeleteSurveys) = Windows.Forms.DialogResult.Yes Then
+			If Utils.ShowQuestionBox(Resources.Texts.NSMain_DeleteSurveys) = DialogResult.Yes Then
 				' check if the current survey is to be deleted: we will want to reset the right panel
 				Dim currentSurveyDeleted As Boolean = False
 
@@ -724,10 +724,10 @@ Namespace Forms
 		''' </summary>
 		Private Sub tsbSurveyCancel_Click(ByVal sender As Object, _
 		  ByVal e As EventArgs)
-			If Utils.ShowQuestionBox(Resources.Texts.NSMain_CancelChanges) = Windows.Forms.DialogResult.Yes Then
+			If Utils.ShowQuestionBox(Resources.Texts.NSMain_CancelChanges) = DialogResult.Yes Then
 
 				' A new survey has nothing stored to reload, so cancelling just closes it.
-				If Me._currentSurvey.State = BaseBusinessObject.DataState.New Then
+				If Me._currentSurvey.State = BaseBusinessObject.DataState.Created Then
 					' new survey: simply reset the right panel
 					Me.ResetRightPanel()
 					Me.DisableSurveyUI(True)
@@ -768,7 +768,7 @@ Namespace Forms
 
 			' open the dialog for editing the list of additional variables of the survey
 			Dim additionalDataDialog As New AdditionalDataDialog(Me._currentSurvey.AdditionalDataDef)
-			If additionalDataDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+			If additionalDataDialog.ShowDialog() = DialogResult.OK Then
 				' The additional-variable definitions are replaced only on OK. The grid is rebound
 				' so their columns appear.
 				Me._currentSurvey.AdditionalDataDef = additionalDataDialog.EditedData
@@ -817,7 +817,7 @@ Namespace Forms
 		''' </summary>
 		Private Sub tsbExportExcel_Click(ByVal sender As Object, ByVal e As EventArgs)
 			Dim includeICAStats As Boolean = (Utils.ShowQuestionBox( _
-			  Resources.Texts.NSMain_ExportPerformICA) = Windows.Forms.DialogResult.Yes)
+			  Resources.Texts.NSMain_ExportPerformICA) = DialogResult.Yes)
 			' For example, a survey named "North" gives "North_standard_cluster.txt" when the
 			' cluster statistics are requested. An empty or blank name gives
 			' "Report_standard.txt".
@@ -841,7 +841,7 @@ Namespace Forms
 			If Me.sfdReport.ShowDialog() = DialogResult.OK Then
 				Using New WaitNotice(Me, Resources.Texts._Msg_GenerateGDBReport)
 					' The global report has no error handling of its own.
-					CreateExcelReport(NSAnalysisType.Global, Me.sfdReport.FileName, False) 'ICA does not apply to GDB analysis 
+					CreateExcelReport(NSAnalysisType.GDB, Me.sfdReport.FileName, False) 'ICA does not apply to GDB analysis 
 				End Using
 			End If
 		End Sub

@@ -260,9 +260,9 @@ Namespace Resources
             End Get
         End Property
 
-        Friend Shared ReadOnly Property _Label_WHOStdAndRef() As String
+        Friend Shared ReadOnly Property _Label_MELVADEXStdAndRef() As String
             Get
-                Return ResourceManager.GetString("_Label_WHOStdAndRef", resourceCulture)
+                Return ResourceManager.GetString("_Label_MELVADEXStdAndRef", resourceCulture)
             End Get
         End Property
 
