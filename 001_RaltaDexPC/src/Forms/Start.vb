@@ -20,6 +20,8 @@ Namespace Forms
             title.Dock = DockStyle.Top
             title.Height = 80
             Me.Controls.Add(title)
+            AddButton("About", Nothing, Sub() Call New AboutDialog().ShowDialog(Me))
+            AddButton("Help", Properties.Resources.Mobile_Help_16, Sub() ShowHelp("Start"))
         End Sub
 
         ''' <summary>
@@ -39,7 +41,15 @@ Namespace Forms
         ''' Opens the help page of a topic ("AC", "IA", "NS" or "Start").
         ''' </summary>
         Public Shared Sub ShowHelp(ByVal topic As String)
-            Throw New NotImplementedException("Help pages and the About dialog")
+            Dim folder As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Start).Assembly.Location), "Help")
+            Dim localized As String = IO.Path.Combine(folder, Globalization.CultureInfo.CurrentUICulture.Name)
+            If IO.Directory.Exists(localized) Then folder = localized
+            Dim path As String = IO.Path.Combine(folder, topic & ".html")
+            Dim page As New Help()
+            ' The form keeps the path: without a browser engine (mono) the control reports no Url.
+            page.Tag = path
+            page.Navigate(path)
+            page.Show()
         End Sub
 
     End Class
