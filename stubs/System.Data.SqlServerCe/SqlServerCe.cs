@@ -183,18 +183,31 @@ namespace System.Data.SqlServerCe
 
         public object ExecuteScalar()
         {
-            object o;
-            using (SqliteCommand com = CreateInner()) o = com.ExecuteScalar();
+            object o = null;
+            using (SqliteCommand com = CreateInner())
+            using (IDataReader reader = com.ExecuteReader())
+                if (reader.Read()) o = ReadValue(reader, 0);
             if (o is long)
             {
                 if (AsksIdentity) return Convert.ToDecimal(o, CultureInfo.InvariantCulture);
                 return Convert.ToInt32(o, CultureInfo.InvariantCulture);
             }
-            return ToClr(o);
+            return o;
         }
 
-        /// <summary>Turns a date literal written by the DAL back into a DateTime.</summary>
-        internal static object ToClr(object value)
+        /// <summary>
+        /// Reads a column's value, turning a date literal written by the DAL back into a DateTime.
+        /// A datetime column is read as text: Mono.Data.Sqlite would parse it itself and does not
+        /// know that format.
+        /// </summary>
+        internal static object ReadValue(IDataReader reader, int i)
+        {
+            if (reader.IsDBNull(i)) return DBNull.Value;
+            if (!(reader.GetDataTypeName(i) ?? string.Empty).StartsWith("datetime", StringComparison.OrdinalIgnoreCase)) return ToClr(reader.GetValue(i));
+            return ToClr(reader.GetString(i));
+        }
+
+        private static object ToClr(object value)
         {
             string s = value as string;
             if (s != null && DateLiteral.IsMatch(s))
@@ -245,9 +258,9 @@ namespace System.Data.SqlServerCe
                 {
                     for (int i = 0; i < n; i++)
                     {
-                        object v = reader.GetValue(i);
-                        if (first && types[i] == null && v != DBNull.Value) types[i] = v is long ? typeof(long) : v is double ? typeof(double) : typeof(string);
-                        values[i] = v == DBNull.Value ? v : Convert(SqlCeCommand.ToClr(v), types[i]);
+                        object v = SqlCeCommand.ReadValue(reader, i);
+                        if (first && types[i] == null && v != DBNull.Value) types[i] = v is long ? typeof(long) : v is double ? typeof(double) : v is DateTime ? typeof(DateTime) : typeof(string);
+                        values[i] = v == DBNull.Value ? v : Convert(v, types[i]);
                     }
                     if (first)
                     {
