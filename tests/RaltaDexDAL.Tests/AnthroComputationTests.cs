@@ -7,8 +7,7 @@ using Xunit;
 
 namespace RaltaDex.Tests
 {
-    [Collection("Database")]
-    public class AnthroComputationTests : IClassFixture<AnthroTestDatabase>
+    public class AnthroComputationTests : DatabaseTest
     {
         private static readonly decimal NA = AnthroComputation.NA;
 
