@@ -1,4 +1,5 @@
 using System;
+using System.Data;
 
 namespace RaltaDex.BLL.Core
 {
@@ -11,5 +12,10 @@ namespace RaltaDex.BLL.Core
         public BaseDataList<Visit> Visits { get; private set; }
 
         public string DisplayName { get { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); } }
+
+        internal override void Insert(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
+        internal override void Update(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
+        internal override void Delete(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
+        internal override void Reload() { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
     }
 }

@@ -1,4 +1,5 @@
 using System;
+using System.Data;
 using RaltaDex.BLL.Core.Data;
 
 namespace RaltaDex.BLL.Core
@@ -19,5 +20,10 @@ namespace RaltaDex.BLL.Core
         public AdditionalData AdditionalData { get; set; }
 
         public AnthropometricResult AnthroResult { get { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); } }
+
+        internal override void Insert(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
+        internal override void Update(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
+        internal override void Delete(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
+        internal override void Reload() { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
     }
 }

@@ -5,5 +5,14 @@ namespace RaltaDex.BLL.Core.Data
     /// </summary>
     public class Variable
     {
+        internal Variable(VariableDescriptor descriptor)
+        {
+            Descriptor = descriptor;
+        }
+
+        public VariableDescriptor Descriptor { get; private set; }
+
+        /// <summary>A string, decimal, DateTime or bool as Descriptor.DataType says; null when empty.</summary>
+        public object Value { get; set; }
     }
 }
