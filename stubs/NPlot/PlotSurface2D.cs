@@ -37,6 +37,9 @@ namespace NPlot.Windows
         public Axis XAxis2 { get; set; }
         public Axis YAxis2 { get; set; }
 
+        /// <summary>A copy of the list of the drawables added, in order.</summary>
+        public System.Collections.ArrayList Drawables { get { return new System.Collections.ArrayList(items); } }
+
         public void Add(IDrawable p) { items.Add(p); }
 
         public void AddInteraction(Interactions.Interaction i) { interactions.Add(i); }
