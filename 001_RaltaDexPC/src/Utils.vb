@@ -50,11 +50,61 @@ Public Class Utils
     ''' Adds one editor per additional variable to the panel; the links returned go to SaveAddDataFromControls.
     ''' </summary>
     Public Shared Function CreateAddDataControls(ByVal container As Panel, ByVal data As BLL.Core.Data.AdditionalData) As Dictionary(Of BLL.Core.Data.Variable, Control)
-        Throw New NotImplementedException("Nutritional survey (NS): surveys and their records")
+        Dim links As New Dictionary(Of BLL.Core.Data.Variable, Control)
+        Dim top As Integer = 6
+        For Each v As BLL.Core.Data.Variable In data.Variables
+            Dim label As New Label()
+            label.Text = v.Descriptor.Name
+            label.AutoEllipsis = True
+            label.SetBounds(6, top + 3, 120, 20)
+            Dim editor As Control
+            Select Case v.Descriptor.DataType
+                Case BLL.Core.Data.VariableType.Number
+                    Dim nud As New Controls.NumericUpDownX()
+                    nud.IsNullable = True
+                    nud.DecimalPlaces = 2
+                    nud.Minimum = Decimal.MinValue
+                    nud.Maximum = Decimal.MaxValue
+                    nud.Value = CType(v.Value, Decimal?)
+                    editor = nud
+                Case BLL.Core.Data.VariableType.Date
+                    Dim dtp As New Controls.NullableDateTimePicker()
+                    dtp.Value = CType(v.Value, Date?)
+                    editor = dtp
+                Case BLL.Core.Data.VariableType.YesNo
+                    Dim cb As New CheckBox()
+                    cb.Checked = v.Value IsNot Nothing AndAlso CBool(v.Value)
+                    editor = cb
+                Case Else
+                    editor = New TextBox()
+                    editor.Text = CStr(v.Value)
+            End Select
+            editor.SetBounds(130, top, 180, 20)
+            container.Controls.Add(label)
+            container.Controls.Add(editor)
+            links.Add(v, editor)
+            top += 26
+        Next
+        container.AutoScroll = True
+        Return links
     End Function
 
+    ''' <summary>
+    ''' Writes each editor's value into its variable; an empty editor gives no value.
+    ''' </summary>
     Public Shared Sub SaveAddDataFromControls(ByVal links As Dictionary(Of BLL.Core.Data.Variable, Control))
-        Throw New NotImplementedException("Nutritional survey (NS): surveys and their records")
+        For Each link As KeyValuePair(Of BLL.Core.Data.Variable, Control) In links
+            Select Case link.Key.Descriptor.DataType
+                Case BLL.Core.Data.VariableType.Number
+                    link.Key.Value = CType(link.Value, Controls.NumericUpDownX).Value
+                Case BLL.Core.Data.VariableType.Date
+                    link.Key.Value = CType(link.Value, Controls.NullableDateTimePicker).Value
+                Case BLL.Core.Data.VariableType.YesNo
+                    link.Key.Value = CType(link.Value, CheckBox).Checked
+                Case Else
+                    link.Key.Value = TextToNullableString(link.Value.Text)
+            End Select
+        Next
     End Sub
 
     Public Shared Sub DisplayImportError(ByVal fileName As String, ByVal ex As BLL.Tools.ImportExport.ImportException)

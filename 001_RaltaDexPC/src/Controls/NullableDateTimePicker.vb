@@ -124,6 +124,11 @@ Namespace Controls
             MyBase.WndProc(m)
         End Sub
 
+        ' mono sends no WM_NOTIFY (nor CloseUp): there, opening the dropdown gives the value a date
+        Private Sub NullableDateTimePicker_DropDown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.DropDown
+            Me.SetToDateTimeValue()
+        End Sub
+
         ' if the delete key was pressed, set the value to null
         Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
             If e.KeyCode = Keys.Delete Then
@@ -142,6 +147,8 @@ Namespace Controls
             Set(ByVal value As String)
                 Me._formatAsString = value
                 MyBase.CustomFormat() = value
+                ' mono does not redraw on a new format by itself
+                Me.Invalidate()
             End Set
         End Property
 
@@ -176,6 +183,7 @@ Namespace Controls
                 ' Quoted so letters in the text display literally instead of as date parts.
                 MyBase.CustomFormat() = "'" & Me._nullText & "'"
             End If
+            Me.Invalidate()
         End Sub
 
         Private Sub SetToDateTimeValue()

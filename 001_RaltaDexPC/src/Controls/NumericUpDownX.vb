@@ -50,7 +50,11 @@ Namespace Controls
         End Property
 
         Protected Overrides Sub UpdateEditText()
-            If _isNull Then
+            If _isNull AndAlso Me.UserEdit Then
+                ' mono updates the text of a field being left before validating it: text typed
+                ' into an empty field is validated, not wiped.
+                Me.ValidateEditText()
+            ElseIf _isNull Then
                 Me.Text = String.Empty
             Else
                 MyBase.UpdateEditText()

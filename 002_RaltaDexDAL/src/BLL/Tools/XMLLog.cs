@@ -1,4 +1,6 @@
 using System;
+using System.IO;
+using System.Xml.Linq;
 
 namespace RaltaDex.BLL.Tools
 {
@@ -14,6 +16,19 @@ namespace RaltaDex.BLL.Tools
             Error
         }
 
-        public static void Log(DateTime time, LogLevel level, string message) { throw new NotImplementedException("Nutritional survey (NS): surveys and their records"); }
+        /// <summary>The log file, beside the settings in the user's application-data folder.</summary>
+        public static string FileName
+        {
+            get { return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "RaltaDex", "Log.xml"); }
+        }
+
+        /// <summary>Adds one Entry element (time, level, message) to the log file.</summary>
+        public static void Log(DateTime time, LogLevel level, string message)
+        {
+            Directory.CreateDirectory(Path.GetDirectoryName(FileName));
+            XElement log = File.Exists(FileName) ? XElement.Load(FileName) : new XElement("Log");
+            log.Add(new XElement("Entry", new XAttribute("Time", time.ToString("s")), new XAttribute("Level", level), message));
+            log.Save(FileName);
+        }
     }
 }
