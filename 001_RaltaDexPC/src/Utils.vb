@@ -57,16 +57,41 @@ Public Class Utils
         Throw New NotImplementedException("Nutritional survey (NS): surveys and their records")
     End Sub
 
+    ''' <summary>
+    ''' Tells why the file could not be imported.
+    ''' </summary>
     Public Shared Sub DisplayImportError(ByVal fileName As String, ByVal ex As BLL.Tools.ImportExport.ImportException)
-        Throw New NotImplementedException("NS import and export of surveys")
+        Select Case ex.FailureType
+            Case BLL.Tools.ImportExport.ImportFailureType.Structure
+                ShowErrorBox(String.Format(Resources.Texts._MsgImport_ImportFailedStructure, fileName))
+            Case BLL.Tools.ImportExport.ImportFailureType.MissingField
+                ShowErrorBox(String.Format(Resources.Texts._MsgImport_ImportFailedMissingField, fileName, ex.FieldName))
+            Case BLL.Tools.ImportExport.ImportFailureType.InvalidField
+                ShowErrorBox(String.Format(Resources.Texts._MsgImport_ImportFailedInvalidField, fileName, ex.FieldName))
+            Case Else
+                ShowErrorBox(fileName & ControlChars.NewLine & Resources.Texts._Msg_FileError)
+        End Select
     End Sub
 
+    ''' <summary>
+    ''' Warns that rows were skipped and lists the first ten values in error.
+    ''' </summary>
     Public Shared Sub DisplayImportWarningRows(ByVal fileName As String, ByVal errors As BLL.Tools.ImportExport.ImportFieldError())
-        Throw New NotImplementedException("NS import and export of surveys")
+        Dim message As String = String.Format(Resources.Texts._MsgImport_ImportWarningRows, fileName) & ControlChars.NewLine _
+            & ControlChars.NewLine & Resources.Texts._MsgImport_InfoDetails
+        For Each fieldError As BLL.Tools.ImportExport.ImportFieldError In errors.Take(10)
+            message &= ControlChars.NewLine & String.Format(Resources.Texts._MsgImport_Line, fieldError.Line) & " - " _
+                & String.Format(Resources.Texts._MsgImport_Field, fieldError.Field)
+        Next
+        If errors.Length > 10 Then message &= ControlChars.NewLine & "..."
+        ShowWarningBox(message)
     End Sub
 
+    ''' <summary>
+    ''' Warns that values of the additional fields were cut.
+    ''' </summary>
     Public Shared Sub DisplayImportWarningFields(ByVal fileName As String)
-        Throw New NotImplementedException("NS import and export of surveys")
+        ShowWarningBox(String.Format(Resources.Texts._MsgImport_ImportWarningFields, fileName, BLL.Core.Survey.MaxImportedTextLength))
     End Sub
 
     Public Shared Sub OpenExcel(ByVal fileName As String)

@@ -11,7 +11,7 @@ namespace RaltaDex.BLL.Core
     /// <summary>
     /// A nutritional survey: its options, its records and the additional variables its records carry.
     /// </summary>
-    public class Survey : BaseBusinessObject
+    public partial class Survey : BaseBusinessObject
     {
         private string _name = string.Empty;
         private string _notes;
@@ -67,15 +67,6 @@ namespace RaltaDex.BLL.Core
         public int? GetNewTeamID() { return Records.Max(r => r.Team).GetValueOrDefault() + 1; }
         public int? GetNewRecordID() { return Records.Max(r => r.DisplayID).GetValueOrDefault() + 1; }
         public int? GetNewHouseholdID() { return Records.Max(r => r.Household).GetValueOrDefault() + 1; }
-
-        /// <summary>
-        /// A new survey from imported rows, the columns mapped by field name; the rows that could not
-        /// be read come back in errorList, and additionalFieldsLarger tells whether extra fields were cut.
-        /// </summary>
-        public static Survey CreateSurveyFromExternalData(DataTable data, Dictionary<string, string> mappings, ref ImportFieldError[] errorList, ref bool additionalFieldsLarger) { throw new NotImplementedException("NS import and export of surveys"); }
-        public static BaseDataList<Survey> ImportSurveysFromXML(string fileName) { throw new NotImplementedException("NS import and export of surveys"); }
-        public static void ExportSurveysToXML(BaseDataList<Survey> surveys, string fileName, bool includeResults) { throw new NotImplementedException("NS import and export of surveys"); }
-        public static void ExportSurveyToDelimitedFile(Survey survey, string fileName, char delimiter, bool includeResults) { throw new NotImplementedException("NS import and export of surveys"); }
 
         private void Load(DataRow row)
         {

@@ -21,7 +21,15 @@ namespace RaltaDex.BLL.Tools.ImportExport
             FailureType = failureType;
         }
 
+        /// <summary>An import failure about one field (column) of the file.</summary>
+        public ImportException(ImportFailureType failureType, string fieldName) : this(failureType)
+        {
+            FieldName = fieldName;
+        }
+
         public ImportFailureType FailureType { get; private set; }
+        /// <summary>The field missing or invalid; null for other failures.</summary>
+        public string FieldName { get; private set; }
     }
 
     /// <summary>
@@ -29,5 +37,15 @@ namespace RaltaDex.BLL.Tools.ImportExport
     /// </summary>
     public class ImportFieldError
     {
+        public ImportFieldError(int line, string field)
+        {
+            Line = line;
+            Field = field;
+        }
+
+        /// <summary>The row's number among the file's data rows, the first being 1.</summary>
+        public int Line { get; private set; }
+        /// <summary>The survey field whose value could not be converted.</summary>
+        public string Field { get; private set; }
     }
 }
