@@ -26,6 +26,8 @@ Namespace Forms
             table.AutoScroll = True
             table.Padding = New Padding(8)
             table.ColumnCount = 2
+            ' A last, empty row takes the height left over.
+            table.RowCount = Survey.RecordFields.Length + 1
             For Each field As String In Survey.RecordFields
                 Dim label As New Label()
                 label.Text = Regex.Replace(field, "(?<=[a-z])(?=[A-Z])", " ")
