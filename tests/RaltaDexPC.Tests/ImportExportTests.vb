@@ -25,11 +25,11 @@ Public Class ImportExportTests
         New String() {"3", "f", "30", "12", "90", "Deleted"}}
     Private ReadOnly _dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
 
-    ' z-scores need the growth tables: a copy of the shipped database, opened once.
-    Shared Sub New()
-        Dim db As String = Path.GetTempFileName()
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ImportExportTests).Assembly.Location), "RaltaDex.db"), db, True)
-        Database.Open(db)
+    ' z-scores need the growth tables: each test opens its own copy of the shipped database.
+    Public Sub New()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), Path.Combine(_dir, "RaltaDex.db"))
+        DAL.DBHelper.DisposeConnection()
+        Database.Open(Path.Combine(_dir, "RaltaDex.db"))
     End Sub
 
     <Theory>
@@ -176,6 +176,7 @@ Public Class ImportExportTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        DAL.DBHelper.DisposeConnection()
         Directory.Delete(_dir, True)
     End Sub
 
