@@ -69,8 +69,13 @@ Public Class Utils
         Throw New NotImplementedException("NS import and export of surveys")
     End Sub
 
+    ''' <summary>
+    ''' Shows the file in the spreadsheet program, through its automation object.
+    ''' </summary>
     Public Shared Sub OpenExcel(ByVal fileName As String)
-        Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
+        Dim spreadsheet As Object = CreateObject("Excel.Application")
+        spreadsheet.Workbooks.Open(fileName)
+        spreadsheet.Visible = True
     End Sub
 
 End Class

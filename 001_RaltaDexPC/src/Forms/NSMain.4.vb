@@ -103,46 +103,5 @@ Namespace Forms
 
 #End Region
 
-#Region "Results tab"
-
-        ''' <summary>
-        ''' Also called directly, with e Nothing, to recompute the results. This handler and the
-        ''' two combo handlers run while the form loads too; only the results tab has anything to show.
-        ''' </summary>
-        Private Sub tabNutriSurvey_Selected(ByVal sender As Object, ByVal e As TabControlEventArgs)
-            If Me.tabNutriSurvey.SelectedTab IsNot Me.tabpResults Then
-                Exit Sub
-            End If
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsComboFilter_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If Me.tabNutriSurvey.SelectedTab IsNot Me.tabpResults Then
-                Exit Sub
-            End If
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsComboIndicator_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If Me.tabNutriSurvey.SelectedTab IsNot Me.tabpResults Then
-                Exit Sub
-            End If
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsbResetGraph_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsbCopyGraph_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsbPrintGraph_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-#End Region
-
     End Class
 End Namespace
