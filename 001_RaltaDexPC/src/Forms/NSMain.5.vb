@@ -155,11 +155,12 @@ Namespace Forms
 
         ''' <summary>
         ''' The weighted Gaussian kernel density of the group's z-scores at _normX, in % of children per unit
-        ''' of z; the bandwidth by Silverman's rule, 1.06 SD n^(-1/5), at least 0.1 (a single z-score).
+        ''' of z; the bandwidth by Silverman's rule, 1.06 SD n^(-1/5), with an SD of at least 0.5 so that a few
+        ''' close z-scores do not make a spike.
         ''' </summary>
         Private Function GetDensity(ByVal members As Integer(), ByVal mean As Decimal, ByVal total As Decimal) As Double()
             Dim variance As Double = members.Sum(Function(i) _weights(i) * (_zScores(i) - mean) ^ 2) / total
-            Dim h As Double = Math.Max(1.06 * Math.Sqrt(variance) * members.Length ^ -0.2, 0.1)
+            Dim h As Double = 1.06 * Math.Max(Math.Sqrt(variance), 0.5) * members.Length ^ -0.2
             Return _normX.Select(Function(x) 100 * members.Sum(Function(i) _weights(i) * Math.Exp(-((x - _zScores(i)) / h) ^ 2 / 2)) _
                 / (total * h * Math.Sqrt(2 * Math.PI))).ToArray()
         End Function
