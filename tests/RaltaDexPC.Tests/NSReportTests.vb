@@ -9,25 +9,20 @@ Imports RaltaDex.PC.Forms
 ''' 82 cm (0.2, -2.4, -3.4).
 ''' </summary>
 Public Class NSReportTests
-    Implements IClassFixture(Of NSReportTests.TempDatabase)
+    Implements IDisposable
 
-    ''' <summary>
-    ''' A copy of the shipped database, open for the growth tables.
-    ''' </summary>
-    Public Class TempDatabase
-        Implements IDisposable
+    Private ReadOnly _file As String = IO.Path.GetTempFileName()
 
-        Private ReadOnly _file As String = IO.Path.GetTempFileName()
+    Public Sub New()
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), _file, True)
+        DAL.DBHelper.DisposeConnection()
+        Database.Open(_file)
+    End Sub
 
-        Public Sub New()
-            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TempDatabase).Assembly.Location), "RaltaDex.db"), _file, True)
-            Database.Open(_file)
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            IO.File.Delete(_file)
-        End Sub
-    End Class
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DAL.DBHelper.DisposeConnection()
+        IO.File.Delete(_file)
+    End Sub
 
     Private Shared Function Report(ByVal aType As NSAnalysisType, ByVal improvedClusterAnalysis As Boolean) As String()
         Dim s As New Survey(Nothing)
