@@ -144,8 +144,13 @@ Public Class Utils
         ShowWarningBox(String.Format(Resources.Texts._MsgImport_ImportWarningFields, fileName, BLL.Core.Survey.MaxImportedTextLength))
     End Sub
 
+    ''' <summary>
+    ''' Shows the file in the spreadsheet program, through its automation object.
+    ''' </summary>
     Public Shared Sub OpenExcel(ByVal fileName As String)
-        Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
+        Dim spreadsheet As Object = CreateObject("Excel.Application")
+        spreadsheet.Workbooks.Open(fileName)
+        spreadsheet.Visible = True
     End Sub
 
 End Class
