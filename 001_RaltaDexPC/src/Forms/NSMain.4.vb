@@ -5,7 +5,7 @@ Imports RaltaDex.BLL.Tools
 
 Namespace Forms
     ''' <summary>
-    ''' The survey list, the open survey, the records grid and the results tab of the survey window.
+    ''' The survey list, the open survey, and the records grid of the survey window.
     ''' </summary>
     Partial Public Class NSMain
 
