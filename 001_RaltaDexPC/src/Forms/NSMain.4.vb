@@ -5,7 +5,7 @@ Imports RaltaDex.BLL.Tools
 
 Namespace Forms
     ''' <summary>
-    ''' The survey list, the open survey, the records grid and the results tab of the survey window.
+    ''' The survey list, the open survey, and the records grid of the survey window.
     ''' </summary>
     Partial Public Class NSMain
 
@@ -399,47 +399,6 @@ Namespace Forms
         Private Sub indicatorDisplayPanel_GraphButtonClickedBMI4A(ByVal sender As Object, ByVal e As EventArgs)
             Dim dialog As New GraphDialog(Me._currentSurvey, Me._currentRecord, Indicator.BMIForAge)
             dialog.ShowDialog()
-        End Sub
-
-#End Region
-
-#Region "Results tab"
-
-        ''' <summary>
-        ''' Also called directly, with e Nothing, to recompute the results. This handler and the
-        ''' two combo handlers run while the form loads too; only the results tab has anything to show.
-        ''' </summary>
-        Private Sub tabNutriSurvey_Selected(ByVal sender As Object, ByVal e As TabControlEventArgs)
-            If Me.tabNutriSurvey.SelectedTab IsNot Me.tabpResults Then
-                Exit Sub
-            End If
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsComboFilter_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If Me.tabNutriSurvey.SelectedTab IsNot Me.tabpResults Then
-                Exit Sub
-            End If
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsComboIndicator_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If Me.tabNutriSurvey.SelectedTab IsNot Me.tabpResults Then
-                Exit Sub
-            End If
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsbResetGraph_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsbCopyGraph_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
-        End Sub
-
-        Private Sub tsbPrintGraph_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Throw New NotImplementedException("NS analysis: results tab, standard report, global estimates report")
         End Sub
 
 #End Region
