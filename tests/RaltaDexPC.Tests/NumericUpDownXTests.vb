@@ -21,4 +21,29 @@ Public Class NumericUpDownXTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Typing goes to the inner text box; mono's NumericUpDown then reads it when the field loses focus.
+    ''' </summary>
+    Private Class TypedNumericUpDownX
+        Inherits NumericUpDownX
+        Public Sub TypeAndLeave(ByVal text As String)
+            Me.Controls.OfType(Of TextBox)().Single().Text = text
+            Me.OnLostFocus(EventArgs.Empty)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub TextTypedIntoAnEmptyFieldIsReadWhenTheFieldIsLeft()
+        Using nud As New TypedNumericUpDownX()
+            nud.Maximum = 100D
+            nud.DecimalPlaces = 1
+            nud.IsNullable = True
+            nud.Value = Nothing
+            nud.TypeAndLeave(".")
+            Assert.Null(nud.Value)
+            nud.TypeAndLeave("7.3")
+            Assert.Equal(7.3D, nud.Value)
+        End Using
+    End Sub
+
 End Class

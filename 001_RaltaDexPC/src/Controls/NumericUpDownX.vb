@@ -52,7 +52,9 @@ Namespace Controls
         Protected Overrides Sub UpdateEditText()
             If _isNull AndAlso Me.UserEdit Then
                 ' mono updates the text of a field being left before validating it: text typed
-                ' into an empty field is validated, not wiped.
+                ' into an empty field is validated, not wiped. Cleared first: text that is no number
+                ' comes back here from ValidateEditText.
+                Me.UserEdit = False
                 Me.ValidateEditText()
             ElseIf _isNull Then
                 Me.Text = String.Empty

@@ -22,6 +22,7 @@ Namespace Forms
             Me.Controls.Add(title)
             AddButton("Anthropometric calculator", Properties.Resources.Mobile_AC, Sub() Call New ACMain().Show())
             AddButton("Nutritional survey", Properties.Resources.Mobile_NS, Sub() Call New NSMain().Show())
+            AddButton("Individual assessment", Properties.Resources.Mobile_IA, Sub() Call New IAMain().Show())
             AddButton("About", Nothing, Sub() Call New AboutDialog().ShowDialog(Me))
             AddButton("Help", Properties.Resources.Mobile_Help_16, Sub() ShowHelp("Start"))
         End Sub

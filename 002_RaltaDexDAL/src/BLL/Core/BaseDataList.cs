@@ -20,6 +20,7 @@ namespace RaltaDex.BLL.Core
         public T this[int index] { get { return _items[index]; } }
 
         public void Add(T item) { _items.Add(item); }
+        public void Insert(int index, T item) { _items.Insert(index, item); }
         public bool Contains(T item) { return _items.Contains(item); }
 
         /// <summary>Removes the item, shifting the later ones down by one, and marks it to be deleted.</summary>

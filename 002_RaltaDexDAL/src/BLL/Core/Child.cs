@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using RaltaDex.DAL;
 
 namespace RaltaDex.BLL.Core
 {
@@ -8,14 +9,132 @@ namespace RaltaDex.BLL.Core
     /// </summary>
     public class Child : BaseBusinessObject
     {
-        public DateTime DateOfBirth { get; set; }
-        public BaseDataList<Visit> Visits { get; private set; }
+        private string _displayID, _firstName, _lastName, _notes;
+        private Gender _sex;
+        private DateTime _dateOfBirth = DateTime.Today;
+        // Read from the database on first use.
+        private BaseDataList<Visit> _visits;
 
-        public string DisplayName { get { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); } }
+        /// <summary>A new child, born today until told otherwise.</summary>
+        public Child() { }
 
-        internal override void Insert(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
-        internal override void Update(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
-        internal override void Delete(IDbTransaction trx) { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
-        internal override void Reload() { throw new NotImplementedException("Individual assessment (IA): children, their visits, the visit dialog and options"); }
+        internal Child(DataRow row)
+        {
+            Load(row);
+        }
+
+        public int ChildID { get; private set; }
+        public string DisplayID { get { return _displayID; } set { Set(ref _displayID, value); } }
+        public string FirstName { get { return _firstName; } set { Set(ref _firstName, value); } }
+        public string LastName { get { return _lastName; } set { Set(ref _lastName, value); } }
+        public Gender Sex { get { return _sex; } set { Set(ref _sex, value); } }
+        /// <summary>The date part only.</summary>
+        public DateTime DateOfBirth { get { return _dateOfBirth; } set { Set(ref _dateOfBirth, value.Date); } }
+        public string Notes { get { return _notes; } set { Set(ref _notes, value); } }
+
+        /// <summary>"FirstName LastName", or the ID when there is no name.</summary>
+        public string DisplayName
+        {
+            get
+            {
+                string name = (FirstName + " " + LastName).Trim();
+                return name.Length > 0 ? name : DisplayID;
+            }
+        }
+
+        /// <summary>Oldest first; add new visits with AddVisit to keep that order.</summary>
+        public BaseDataList<Visit> Visits
+        {
+            get
+            {
+                if (_visits == null)
+                {
+                    _visits = new BaseDataList<Visit>();
+                    if (State != DataState.Created)
+                        foreach (DataRow row in DAL.Core.Visits.GetList(ChildID).Rows)
+                            _visits.Add(new Visit(this, row));
+                }
+                return _visits;
+            }
+        }
+
+        /// <summary>Puts the visit before the first one dated later; stored by ApplyDataChanges.</summary>
+        public void AddVisit(Visit visit)
+        {
+            int i = 0;
+            while (i < Visits.Count && Visits[i].Date <= visit.Date)
+                i++;
+            Visits.Insert(i, visit);
+        }
+
+        /// <summary>The stored children, ordered by last and first name.</summary>
+        public static BaseDataList<Child> GetAllChildren()
+        {
+            BaseDataList<Child> children = new BaseDataList<Child>();
+            foreach (DataRow row in DAL.Core.Children.GetList().Rows)
+                children.Add(new Child(row));
+            return children;
+        }
+
+        /// <summary>The next free number: the highest numeric ID of the stored children + 1, or 1.</summary>
+        public static string GetNewDisplayID()
+        {
+            int max = 0, id;
+            foreach (DataRow row in DAL.Core.Children.GetList().Rows)
+                if (int.TryParse(Convert.ToString(row["DisplayID"]), out id) && id > max)
+                    max = id;
+            return (max + 1).ToString();
+        }
+
+        private void Load(DataRow row)
+        {
+            ChildID = Convert.ToInt32(row["ChildID"]);
+            _displayID = DBHelper.GetNullableString(row["DisplayID"]);
+            _firstName = DBHelper.GetNullableString(row["FirstName"]);
+            _lastName = DBHelper.GetNullableString(row["LastName"]);
+            // The stored bit is 1 for male.
+            _sex = Convert.ToBoolean(row["Sex"]) ? Gender.Male : Gender.Female;
+            _dateOfBirth = Convert.ToDateTime(row["DateOfBirth"]);
+            _notes = DBHelper.GetNullableString(row["Notes"]);
+            LoadStored(row);
+        }
+
+        internal override void Insert(IDbTransaction trx)
+        {
+            ChildID = DAL.Core.Children.Add(trx, DisplayID, FirstName, LastName, Sex == Gender.Male, DateOfBirth, null, null, Notes, CreatedBy, LastUpdatedAt);
+        }
+
+        internal override void Update(IDbTransaction trx)
+        {
+            DAL.Core.Children.Update(trx, ChildID, DisplayID, FirstName, LastName, Sex == Gender.Male, DateOfBirth, null, null, Notes, LastUpdatedBy, LastUpdatedAt);
+        }
+
+        /// <summary>Deletes the visits too.</summary>
+        internal override void Delete(IDbTransaction trx)
+        {
+            DAL.Core.Children.Delete(trx, ChildID);
+        }
+
+        /// <summary>The stored fields; the visits are read again on next use.</summary>
+        internal override void Reload()
+        {
+            Load(DAL.Core.Children.Get(ChildID).Rows[0]);
+            _visits = null;
+        }
+
+        /// <summary>The child first (a new one gets its ChildID), then its visits.</summary>
+        internal override void Save(IDbTransaction trx)
+        {
+            base.Save(trx);
+            if (State != DataState.Deleted && _visits != null)
+                _visits.Save(trx);
+        }
+
+        internal override void AcceptChanges()
+        {
+            base.AcceptChanges();
+            if (_visits != null)
+                _visits.AcceptChanges();
+        }
     }
 }

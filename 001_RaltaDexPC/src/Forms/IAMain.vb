@@ -1,0 +1,295 @@
+Imports RaltaDex.BLL
+Imports RaltaDex.BLL.Core
+
+Namespace Forms
+    ''' <summary>
+    ''' Individual assessment: the list of children, the selected child and its visits.
+    ''' </summary>
+    Public Class IAMain
+        Inherits Controls.FormX
+
+        Private ReadOnly lstChildren As New ListBox()
+        Private ReadOnly pnlChild As New Panel()
+        Private ReadOnly txtID As New TextBox()
+        Private ReadOnly txtFirstName As New TextBox()
+        Private ReadOnly txtLastName As New TextBox()
+        Private ReadOnly rbMale As New RadioButton()
+        Private ReadOnly rbFemale As New RadioButton()
+        Private ReadOnly dtpDateOfBirth As New DateTimePicker()
+        Private ReadOnly lblNbVisits As New Label()
+        Private ReadOnly lvVisits As New ListView()
+
+        Private _children As BaseDataList(Of Child)
+        Private _currentChild As Child
+        ' Set while the controls are filled by code, so that their events write nothing back.
+        Private _suspendEvents As Boolean
+
+        Public Sub New()
+            Me.Text = "Individual assessment"
+            Me.ClientSize = New Size(820, 520)
+            Me.StartPosition = FormStartPosition.CenterScreen
+            ' The stored visits read their additional data into the program's template.
+            Visit.AdditionalDataTemplate = Program.AppSettings.IAAdditionalDataTemplate
+
+            ' Docking runs from the last control added, so the filling panel comes first.
+            pnlChild.Dock = DockStyle.Fill
+            Me.Controls.Add(pnlChild)
+            Dim left As New Panel()
+            left.Dock = DockStyle.Left
+            left.Width = 240
+            lstChildren.Dock = DockStyle.Fill
+            lstChildren.DisplayMember = "DisplayName"
+            left.Controls.Add(lstChildren)
+            Dim title As New Label()
+            title.Text = Resources.Texts.IAMain_Children
+            title.Dock = DockStyle.Top
+            left.Controls.Add(title)
+            Me.Controls.Add(left)
+            Dim ts As New ToolStrip()
+            AddTool(ts, "New child", Properties.Resources.Mobile_Toolbar_AddNew, AddressOf NewChild)
+            AddTool(ts, "Delete", Properties.Resources.Mobile_Toolbar_Delete, AddressOf DeleteChild)
+            AddTool(ts, "Save", Properties.Resources.Mobile_Toolbar_Save, AddressOf SaveClick)
+            AddTool(ts, "Cancel", Properties.Resources.Mobile_Toolbar_Cancel, AddressOf CancelChanges)
+            AddTool(ts, "Options", Properties.Resources.Mobile_Toolbar_Options, Sub() Call New IAOptionsDialog().ShowDialog(Me))
+            AddTool(ts, "Help", Properties.Resources.Mobile_Help_16, Sub() Start.ShowHelp("IA"))
+            Me.Controls.Add(ts)
+
+            AddField("ID", txtID, 10)
+            AddField(Resources.Texts._Reports_FirstName, txtFirstName, 40)
+            AddField(Resources.Texts._Reports_LastName, txtLastName, 70)
+            rbMale.Text = Resources.Texts._Value_GenderMale
+            AddField(Resources.Texts._Label_Sex, rbMale, 100)
+            rbMale.Width = 90
+            rbFemale.Text = Resources.Texts._Value_GenderFemale
+            rbFemale.SetBounds(240, 100, 100, 22)
+            pnlChild.Controls.Add(rbFemale)
+            dtpDateOfBirth.Format = DateTimePickerFormat.Short
+            AddField(Resources.Texts._Reports_DateOfBirth, dtpDateOfBirth, 130)
+            lblNbVisits.SetBounds(10, 175, 100, 20)
+            pnlChild.Controls.Add(lblNbVisits)
+            AddButton("New visit", 120, AddressOf NewVisit)
+            AddButton("Open", 220, AddressOf OpenVisit)
+            AddButton("Delete", 320, AddressOf DeleteVisits)
+            lvVisits.SetBounds(10, 200, 560, 280)
+            lvVisits.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+            lvVisits.View = View.Details
+            lvVisits.FullRowSelect = True
+            lvVisits.HideSelection = False
+            lvVisits.Columns.Add(Resources.Texts._Reports_DateOfVisit, 120)
+            lvVisits.Columns.Add(Resources.Texts._Label_WeightKg, 100)
+            lvVisits.Columns.Add(Resources.Texts._Label_LengthHeightCm, 140)
+            pnlChild.Controls.Add(lvVisits)
+
+            For Each c As Control In New Control() {txtID, txtFirstName, txtLastName}
+                AddHandler c.TextChanged, AddressOf ChildFieldChanged
+            Next
+            AddHandler rbMale.CheckedChanged, AddressOf ChildFieldChanged
+            AddHandler rbFemale.CheckedChanged, AddressOf ChildFieldChanged
+            AddHandler dtpDateOfBirth.ValueChanged, AddressOf ChildFieldChanged
+            AddHandler lstChildren.SelectedIndexChanged, AddressOf lstChildren_SelectedIndexChanged
+            AddHandler lvVisits.DoubleClick, AddressOf OpenVisit
+            AddHandler Me.FormClosing, Sub(sender, e) e.Cancel = Not AskForSave()
+
+            LoadChildList(Nothing)
+        End Sub
+
+#Region "Layout"
+
+        Private Shared Sub AddTool(ByVal ts As ToolStrip, ByVal text As String, ByVal image As Image, ByVal onClick As EventHandler)
+            Dim button As New ToolStripButton(text, image, onClick)
+            button.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
+            ts.Items.Add(button)
+        End Sub
+
+        Private Sub AddField(ByVal text As String, ByVal field As Control, ByVal top As Integer)
+            Dim label As New Label()
+            label.Text = text
+            label.SetBounds(10, top + 3, 120, 20)
+            field.SetBounds(140, top, 200, 22)
+            pnlChild.Controls.Add(label)
+            pnlChild.Controls.Add(field)
+        End Sub
+
+        Private Sub AddButton(ByVal text As String, ByVal left As Integer, ByVal onClick As EventHandler)
+            Dim button As New Button()
+            button.Text = text
+            button.SetBounds(left, 170, 90, 25)
+            AddHandler button.Click, onClick
+            pnlChild.Controls.Add(button)
+        End Sub
+
+#End Region
+
+#Region "Children"
+
+        ''' <summary>
+        ''' Reads the children again and shows the one with the ChildID of selected (none when Nothing or not stored).
+        ''' </summary>
+        Private Sub LoadChildList(ByVal selected As Child)
+            _children = Child.GetAllChildren()
+            Dim match As Child = Nothing
+            If selected IsNot Nothing Then match = _children.SmartFind("ChildID", selected.ChildID)
+            _suspendEvents = True
+            lstChildren.Items.Clear()
+            lstChildren.Items.AddRange(_children.ToArray())
+            lstChildren.SelectedItem = match
+            _suspendEvents = False
+            ShowChild(match)
+        End Sub
+
+        ''' <summary>
+        ''' Makes c the current child and fills the controls from it; Nothing empties and disables them.
+        ''' </summary>
+        Private Sub ShowChild(ByVal c As Child)
+            _currentChild = c
+            pnlChild.Enabled = c IsNot Nothing
+            _suspendEvents = True
+            If c Is Nothing Then c = New Child()
+            txtID.Text = c.DisplayID
+            txtID.ReadOnly = Program.AppSettings.IAAutoID
+            txtFirstName.Text = c.FirstName
+            txtLastName.Text = c.LastName
+            ' A new child has no sex until one is chosen.
+            Dim stored As Boolean = c.State <> BaseBusinessObject.DataState.Created
+            rbMale.Checked = stored AndAlso c.Sex = Gender.Male
+            rbFemale.Checked = stored AndAlso c.Sex = Gender.Female
+            dtpDateOfBirth.Value = c.DateOfBirth
+            _suspendEvents = False
+            ShowVisits()
+        End Sub
+
+        Private Sub ChildFieldChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If _suspendEvents Then Exit Sub
+            _currentChild.DisplayID = Utils.TextToNullableString(txtID.Text.Trim())
+            _currentChild.FirstName = Utils.TextToNullableString(txtFirstName.Text.Trim())
+            _currentChild.LastName = Utils.TextToNullableString(txtLastName.Text.Trim())
+            If rbMale.Checked Then _currentChild.Sex = Gender.Male
+            If rbFemale.Checked Then _currentChild.Sex = Gender.Female
+            _currentChild.DateOfBirth = dtpDateOfBirth.Value
+        End Sub
+
+        Private Sub lstChildren_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If _suspendEvents OrElse lstChildren.SelectedItem Is _currentChild Then Exit Sub
+            Dim selected As Child = CType(lstChildren.SelectedItem, Child)
+            If AskForSave() Then
+                LoadChildList(selected)
+            Else
+                _suspendEvents = True
+                lstChildren.SelectedItem = _currentChild
+                _suspendEvents = False
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Offers to save the changed child; False when the save failed, so the caller stops. The callers
+        ''' read the children again, which drops the changes not saved.
+        ''' </summary>
+        Private Function AskForSave() As Boolean
+            If _currentChild Is Nothing OrElse _currentChild.State = BaseBusinessObject.DataState.Unchanged Then Return True
+            If Utils.ShowQuestionBox(Resources.Texts.IAMain_SaveChild) = DialogResult.No Then Return True
+            Return SaveChild()
+        End Function
+
+        Private Function SaveChild() As Boolean
+            If Not rbMale.Checked AndAlso Not rbFemale.Checked Then
+                Utils.ShowErrorBox(Resources.Texts.IAMain_MsgInvalidSex)
+                Return False
+            End If
+            Try
+                _currentChild.ApplyDataChanges()
+            Catch ex As Exception
+                Utils.ShowErrorBox(Resources.Texts._Msg_SaveError)
+                Return False
+            End Try
+            Return True
+        End Function
+
+        Private Sub NewChild(ByVal sender As Object, ByVal e As EventArgs)
+            If Not AskForSave() Then Exit Sub
+            LoadChildList(Nothing)
+            Dim c As New Child()
+            If Program.AppSettings.IAAutoID Then c.DisplayID = Child.GetNewDisplayID()
+            ShowChild(c)
+        End Sub
+
+        Private Sub DeleteChild(ByVal sender As Object, ByVal e As EventArgs)
+            Dim selected As Child = CType(lstChildren.SelectedItem, Child)
+            If selected Is Nothing OrElse Utils.ShowQuestionBox(Resources.Texts.IAMain_DeleteChildren) <> DialogResult.Yes Then Exit Sub
+            _children.RemoveWithDelete(selected)
+            Try
+                _children.ApplyDataChanges()
+            Catch ex As Exception
+                Utils.ShowErrorBox(Resources.Texts._Msg_SaveError)
+            End Try
+            LoadChildList(Nothing)
+        End Sub
+
+        Private Sub SaveClick(ByVal sender As Object, ByVal e As EventArgs)
+            If _currentChild IsNot Nothing AndAlso SaveChild() Then LoadChildList(_currentChild)
+        End Sub
+
+        ''' <summary>
+        ''' A new child is closed; a stored one is read again.
+        ''' </summary>
+        Private Sub CancelChanges(ByVal sender As Object, ByVal e As EventArgs)
+            If _currentChild Is Nothing OrElse Utils.ShowQuestionBox(Resources.Texts.IAMain_CancelChanges) <> DialogResult.Yes Then Exit Sub
+            If _currentChild.State = BaseBusinessObject.DataState.Created Then
+                ShowChild(Nothing)
+            Else
+                _currentChild.DiscardDataChanges()
+                ShowChild(_currentChild)
+            End If
+        End Sub
+
+#End Region
+
+#Region "Visits"
+
+        Private Sub ShowVisits()
+            lvVisits.Items.Clear()
+            If _currentChild IsNot Nothing Then
+                For Each v As Visit In _currentChild.Visits
+                    Dim item As New ListViewItem(New String() {v.Date.ToShortDateString(), CStr(v.Weight), CStr(v.Height)})
+                    item.Tag = v
+                    lvVisits.Items.Add(item)
+                Next
+            End If
+            lblNbVisits.Text = String.Format(Resources.Texts.IAMain_LabelNbVisits, lvVisits.Items.Count)
+        End Sub
+
+        ''' <summary>
+        ''' The visits are stored with the child, so the child counts as changed.
+        ''' </summary>
+        Private Sub VisitsChanged()
+            _currentChild.SetModified()
+            ShowVisits()
+        End Sub
+
+        Private Sub NewVisit(ByVal sender As Object, ByVal e As EventArgs)
+            Using dialog As New IAVisitDialog(_currentChild, Nothing)
+                If dialog.ShowDialog(Me) = DialogResult.OK Then
+                    _currentChild.AddVisit(dialog.CurrentVisit)
+                    VisitsChanged()
+                End If
+            End Using
+        End Sub
+
+        Private Sub OpenVisit(ByVal sender As Object, ByVal e As EventArgs)
+            If lvVisits.SelectedItems.Count = 0 Then Exit Sub
+            Using dialog As New IAVisitDialog(_currentChild, CType(lvVisits.SelectedItems(0).Tag, Visit))
+                If dialog.ShowDialog(Me) = DialogResult.OK Then VisitsChanged()
+            End Using
+        End Sub
+
+        Private Sub DeleteVisits(ByVal sender As Object, ByVal e As EventArgs)
+            If lvVisits.SelectedItems.Count = 0 OrElse Utils.ShowQuestionBox(Resources.Texts.IAMain_DeleteVisits) <> DialogResult.Yes Then Exit Sub
+            For Each item As ListViewItem In lvVisits.SelectedItems
+                _currentChild.Visits.RemoveWithDelete(CType(item.Tag, Visit))
+            Next
+            VisitsChanged()
+        End Sub
+
+#End Region
+
+    End Class
+End Namespace
