@@ -20,6 +20,7 @@ Namespace Forms
             title.Dock = DockStyle.Top
             title.Height = 80
             Me.Controls.Add(title)
+            AddButton("Settings", Properties.Resources.Mobile_Toolbar_Options, Sub() Call New SettingsDialog().ShowDialog(Me))
             AddButton("About", Nothing, Sub() Call New AboutDialog().ShowDialog(Me))
             AddButton("Help", Properties.Resources.Mobile_Help_16, Sub() ShowHelp("Start"))
         End Sub
