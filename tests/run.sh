@@ -6,6 +6,9 @@ export MONO_IOMAP=all
 dotnet build tests/RaltaDexDAL.Tests/RaltaDexDAL.Tests.csproj
 dotnet build tests/RaltaDexPC.Tests/RaltaDexPC.Tests.vbproj
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+# A temporary home for the tests: the settings, the log and the file dialog's memory go there.
+export HOME=$(mktemp -d)
+trap 'rm -rf "$HOME"' EXIT
 status=0
 for t in tests/RaltaDexDAL.Tests/bin/Debug/net48/RaltaDexDAL.Tests.dll tests/RaltaDexPC.Tests/bin/Debug/net48/RaltaDexPC.Tests.dll; do
     xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$t" -noshadow -parallel none | tee /tmp/xunit.out || status=1

@@ -12,8 +12,10 @@ namespace RaltaDex.BLL
         /// </summary>
         public static bool CacheReferenceData { get; set; }
 
+        /// <summary>Opens the database file, closing one opened before.</summary>
         public static void Open(string fileName)
         {
+            DBHelper.DisposeConnection();
             DBHelper.Init(fileName, string.Empty, 256);
         }
     }
