@@ -5,7 +5,7 @@ using System.Xml.Linq;
 namespace RaltaDex.BLL.Tools
 {
     /// <summary>
-    /// The program's log, kept as an XML file.
+    /// The program's log, kept as an XML file: RaltaDex/Log.xml in the user's application-data folder.
     /// </summary>
     public static class XMLLog
     {
