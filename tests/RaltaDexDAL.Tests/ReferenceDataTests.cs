@@ -30,7 +30,7 @@ namespace RaltaDex.Tests
 
             GeographicalData.LoadFromFile(GeographicalData.DataType.District, Write("Rimac", "", "Rimac ", "Callao"));
             Assert.Equal(2, GeographicalData.GetAll(GeographicalData.DataType.District, false).Count);
-            Assert.Equal(0, GeographicalData.GetAll(GeographicalData.DataType.State, false).Count);
+            Assert.Empty(GeographicalData.GetAll(GeographicalData.DataType.State, false));
 
             SALB.LoadSALBFromFile(Write("PER;Lima;Barranco", "", "per;Lima;Barranco", "PER;Lima;Rimac"), Country.GetCountries(false));
             SALB.Level1 lima = Assert.Single(Level1Of("PER"));
@@ -78,7 +78,7 @@ namespace RaltaDex.Tests
             {
                 Assert.Same(GeographicalData.GetAll(state, true), GeographicalData.GetAll(state, true));
                 GeographicalData.LoadFromFile(state, Write("Lima"));
-                Assert.Equal(1, GeographicalData.GetAll(state, true).Count);
+                Assert.Single(GeographicalData.GetAll(state, true));
             }
             finally
             {

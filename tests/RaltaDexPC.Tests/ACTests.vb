@@ -7,21 +7,7 @@ Imports RaltaDex.PC.Forms
 ''' The anthropometric calculator and its growth chart, on a copy of the shipped database.
 ''' </summary>
 Public Class ACTests
-    Implements IDisposable
-
-    Private ReadOnly _file As String = IO.Path.GetTempFileName()
-
-    Public Sub New()
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), _file, True)
-        DAL.DBHelper.DisposeConnection()
-        Database.Open(_file)
-        PC.Program.AppSettings = New PC.Config()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        DAL.DBHelper.DisposeConnection()
-        IO.File.Delete(_file)
-    End Sub
+    Inherits DatabaseTest
 
     ''' <summary>A private field of a form or control (the designers declare them Private).</summary>
     Private Shared Function Field(ByVal owner As Object, ByVal name As String) As Object

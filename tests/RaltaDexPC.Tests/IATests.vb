@@ -9,22 +9,10 @@ Imports RaltaDex.PC.Forms
 ''' on a copy of the shipped database.
 ''' </summary>
 Public Class IATests
-    Implements IDisposable
+    Inherits DatabaseTest
 
     Private Shared ReadOnly Dob As New Date(2022, 1, 1)
-    Private ReadOnly _file As String = IO.Path.GetTempFileName()
     Private _failure As Exception
-
-    Public Sub New()
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), _file, True)
-        DAL.DBHelper.DisposeConnection()
-        Database.Open(_file)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        DAL.DBHelper.DisposeConnection()
-        IO.File.Delete(_file)
-    End Sub
 
     Private Shared Function NewChild(ParamArray dates As Date()) As Child
         Dim c As New Child() With {.DisplayID = "1", .FirstName = "Ana", .Sex = Gender.Female, .DateOfBirth = Dob}

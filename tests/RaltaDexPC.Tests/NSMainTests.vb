@@ -10,26 +10,21 @@ Imports RaltaDex.PC.Forms
 ''' boxes) are answered from Application.Idle. Each test works on its own copy of the database.
 ''' </summary>
 Public Class NSMainTests
-    Implements IDisposable
+    Inherits DatabaseTest
 
-    Private ReadOnly _file As String = IO.Path.GetTempFileName()
     Private ReadOnly _steps As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
     Private _failure As Exception
     Private _main As NSMain
 
     Public Sub New()
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), _file, True)
-        DAL.DBHelper.DisposeConnection()
-        Database.Open(_file)
         AddHandler Application.Idle, AddressOf AnswerOpenWindow
         _main = OpenMain()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         RemoveHandler Application.Idle, AddressOf AnswerOpenWindow
         _main.Dispose()
-        DAL.DBHelper.DisposeConnection()
-        IO.File.Delete(_file)
+        MyBase.Dispose()
     End Sub
 
 #Region "Driving the forms"

@@ -9,20 +9,7 @@ Imports RaltaDex.PC.Forms
 ''' 82 cm (0.2, -2.4, -3.4).
 ''' </summary>
 Public Class NSReportTests
-    Implements IDisposable
-
-    Private ReadOnly _file As String = IO.Path.GetTempFileName()
-
-    Public Sub New()
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), _file, True)
-        DAL.DBHelper.DisposeConnection()
-        Database.Open(_file)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        DAL.DBHelper.DisposeConnection()
-        IO.File.Delete(_file)
-    End Sub
+    Inherits DatabaseTest
 
     Private Shared Function Report(ByVal aType As NSAnalysisType, ByVal improvedClusterAnalysis As Boolean) As String()
         Dim s As New Survey(Nothing)
