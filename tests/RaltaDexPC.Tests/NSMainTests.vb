@@ -213,6 +213,11 @@ Public Class NSMainTests
         Run(_main, "tsbRecordsFilter_Click")
         AssertAnswered()
         Assert.Equal(2, Grid().RowCount)
+        ' The options button refills the grid with every record of the survey.
+        Answer(Of NSOptionsDialog)(Sub(d) Run(d, "btnOk_Click"))
+        Run(_main, "tsbSurveyOptions_Click")
+        AssertAnswered()
+        Assert.NotNull(Cell(2, "colWeight"))
         Run(_main, "tsbFilterBack_Click")
         Assert.Equal(3, Grid().RowCount)
     End Sub

@@ -190,7 +190,7 @@ Namespace Forms
                 Me._sortedColumn = -1
             End If
             Me._records = New List(Of Record)(Me._currentSurvey.Records)
-            Me.SortRecords()
+            Me.SortRecords(Me._records.Count)
             Me.tsbFilterBack.Visible = False
             Me.dgvRecords.RowCount = Me._records.Count
             Me.UpdateIndicators()
@@ -256,13 +256,14 @@ Namespace Forms
         End Sub
 
         ''' <summary>
-        ''' Orders _records by the sorted column; a record without a value comes first.
+        ''' Orders the first count records of _records (those shown) by the sorted column; a
+        ''' record without a value comes first.
         ''' </summary>
-        Private Sub SortRecords()
+        Private Sub SortRecords(ByVal count As Integer)
             If Me._sortedColumn < 0 Then
                 Exit Sub
             End If
-            Me._records.Sort(Function(a As Record, b As Record)
+            Me._records.Sort(0, count, Comparer(Of Record).Create(Function(a As Record, b As Record)
                                  Dim x As Object = Me.GetRecordValue(a, Me._sortedColumn)
                                  Dim y As Object = Me.GetRecordValue(b, Me._sortedColumn)
                                  Dim order As Integer
@@ -272,7 +273,7 @@ Namespace Forms
                                      order = Collections.Comparer.Default.Compare(x, y)
                                  End If
                                  Return If(Me._sOrder = SortOrder.Descending, -order, order)
-                             End Function)
+                             End Function))
             Me.dgvRecords.Columns(Me._sortedColumn).HeaderCell.SortGlyphDirection = Me._sOrder
         End Sub
 
@@ -286,7 +287,7 @@ Namespace Forms
             Me._sOrder = If(Me._sortedColumn = e.ColumnIndex AndAlso Me._sOrder = SortOrder.Ascending, _
               SortOrder.Descending, SortOrder.Ascending)
             Me._sortedColumn = e.ColumnIndex
-            Me.SortRecords()
+            Me.SortRecords(Me.dgvRecords.RowCount)
             Me.dgvRecords.Invalidate()
             ' The selected row now shows another record.
             If Me.dgvRecords.CurrentRow IsNot Nothing Then
@@ -357,7 +358,7 @@ Namespace Forms
             End If
             Dim kept As New List(Of Record)
             Try
-                For Each r As Record In Me._records
+                For Each r As Record In Me._records.GetRange(0, Me.dgvRecords.RowCount)
                     Dim value As Object = Me.GetRecordValue(r, dialog.ColumnIndex)
                     If value IsNot Nothing _
                       AndAlso (dialog.RangeFrom.Trim.Length = 0 OrElse Collections.Comparer.Default.Compare(value, Convert.ChangeType(dialog.RangeFrom, value.GetType())) >= 0) _
@@ -371,9 +372,13 @@ Namespace Forms
                 Exit Sub
             End Try
             Me._currentRecord = Nothing
+            ' The kept records come first and are the ones shown; the others follow, so the grid
+            ' can still be refilled with all the survey's records, as the options button does.
+            Dim shown As Integer = kept.Count
+            kept.AddRange(Me._records.Except(kept))
             Me._records = kept
             Me.dgvRecords.RowCount = 0
-            Me.dgvRecords.RowCount = Me._records.Count
+            Me.dgvRecords.RowCount = shown
             Me.tsbFilterBack.Visible = True
             Me.UpdateIndicators()
             Me.RefreshUI()
