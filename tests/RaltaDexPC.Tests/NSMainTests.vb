@@ -223,6 +223,23 @@ Public Class NSMainTests
     End Sub
 
     <Fact>
+    Public Sub ApproximateBirthDateKeepsItsDayInTheRecordDialog()
+        Dim s As New Survey(Nothing)
+        Dim r As New Record(s)
+        r.Date = New Date(2026, 12, 15)
+        r.DateOfBirth = New Date(2024, 6, 10)
+        r.DateOfBirthIsApprox = True
+        Using d As New NSRecordDialog(s, r)
+            d.Show()
+            Dim dob As DateTimePicker = Field(Of DateTimePicker)(d, "dtpDateOfBirth")
+            dob.Value = New Date(2024, 6, 20)
+            Assert.Equal(New Date(2024, 6, 10), dob.Value)
+            dob.Value = New Date(2024, 9, 10)
+            Assert.Equal(9, dob.Value.Month)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OptionsArePersistedWithTheSurveyAndNumberRecords()
         NewSurvey("Options")
         Answer(Of NSOptionsDialog)(

@@ -62,6 +62,7 @@ Public Class NSReportTests
     Public Sub GlobalEstimatesReport()
         Dim lines As String() = Report(NSAnalysisType.GDB, False)
         Assert.Equal({"Global estimates*", "", "Country:", "Reference population:", "Administrative level:", "Survey month and year:", "", "Section 1: both sexes"}, lines.Take(8))
+        Assert.Contains("% > +1SD" & vbTab & "% > +2SD" & vbTab & "% > +3SD", lines(9))
         ' The weight-for-age cells of the total row are blank; height-for-age: 16.7 % below -3 SD, 50 % below -2 SD.
         Assert.StartsWith("Total (5-19)" & vbTab & "(61-228)" & vbTab & "6" & vbTab & vbTab & vbTab & vbTab & vbTab & "16.7" & vbTab & "50.0" & vbTab, lines(10))
         ' Section 4: the total, then the clusters in order.

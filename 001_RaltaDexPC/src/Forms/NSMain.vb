@@ -78,9 +78,9 @@ Namespace Forms
 		   & "##MEAN##" & vbTab & "##SD##" & vbTab _
 		   & "% < -3##SD##" & vbTab _
 		   & "% < -2##SD##" & vbTab _
-		   & "% < +1##SD##" & vbTab _
-		   & "% < +2##SD##" & vbTab _
-		   & "% < +3##SD##" & vbTab _
+		   & "% > +1##SD##" & vbTab _
+		   & "% > +2##SD##" & vbTab _
+		   & "% > +3##SD##" & vbTab _
 		   & "##MEAN##" & vbTab & "##SD##" & vbTab
 
 		''' <summary>

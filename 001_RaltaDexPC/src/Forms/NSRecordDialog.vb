@@ -128,6 +128,7 @@ Partial Public Class NSRecordDialog
                     If(Not _currentRecord.Date Is Nothing, _
                         _currentRecord.Date, DateTime.Today))
         cbDateIsApprox.Checked = _currentRecord.DateOfBirthIsApprox
+        Me._dobPrevDate = dtpDateOfBirth.Value
         ' This handler ignores _suspendEvents and runs RefreshAge, so the age must be assigned
         ' after it or that value would be overwritten.
         cbDateIsUnknown.Checked = _currentRecord.DateOfBirth Is Nothing
