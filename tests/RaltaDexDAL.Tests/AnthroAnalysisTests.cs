@@ -70,9 +70,10 @@ namespace RaltaDex.Tests
             int[] groups = _survey.Options.AgeGroups;
             Assert.Equal(new[] { 0, 6, 12, 24, 36, 48, 61, 120, 180, 228 }, groups);
             Assert.Equal(new[] { 5, 6, 8, -1, -1 }, new[] { 60.99m, 61m, 228.9m, 229m, AnthroComputation.NA }.Select(a => AnthroAnalysis.GetAgeGroupIndex(groups, a)));
-            Child(96); Child(110, age: 61);
+            // An age of 12 months (365 days, 11.99 months) stays in the 12-23 group.
+            Child(96); Child(110, age: 61); Child(75, age: 12);
             AnalysisResult[] byAge = AnthroAnalysis.GetPrevalencesValuesByAgeGroups(_survey.Options, _survey.Records.ToArray(), Indicator.HeightForAge, NSAnalysisType.Standard, false);
-            Assert.Equal(new[] { 0m, 0m, 0m, 0m, 1m, 0m, 1m, 0m, 0m }, byAge.Select(r => r.PopCount));
+            Assert.Equal(new[] { 0m, 0m, 1m, 0m, 1m, 0m, 1m, 0m, 0m }, byAge.Select(r => r.PopCount));
         }
 
         [Fact]

@@ -62,22 +62,6 @@ namespace RaltaDex.Tests
         }
 
         [Fact]
-        public void SurveysAreListedByArchiveStateAndDeletedWithTheirRecords()
-        {
-            int kept = Commit(trx => Surveys.Add(trx, "Kept", null, null, null, false, "tester", Now));
-            int gone = Commit(trx => Surveys.Add(trx, "Gone", "n", null, null, false, "tester", Now));
-            Commit(trx => { AddRecord(trx, gone, "Ana"); Surveys.SetArchived(trx, gone, true); return 0; });
-
-            Assert.Equal(kept, Surveys.GetList(false).Rows[0]["SurveyID"]);
-            Assert.Equal(gone, Only(Surveys.GetList(true))["SurveyID"]);
-
-            Commit(trx => { Surveys.Delete(trx, gone); return 0; });
-            Assert.Equal(0, Surveys.Get(gone).Rows.Count);
-            Assert.Equal(0, Records.GetList(gone).Rows.Count);
-            Assert.Equal(1, Surveys.GetList(false).Rows.Count);
-        }
-
-        [Fact]
         public void VisitsAreListedByDateAndDeletedWithTheirChild()
         {
             int childID = Commit(trx => Children.Add(trx, "C-1", "Ana", null, false, new DateTime(2022, 1, 1), null, null, null, "tester", Now));

@@ -22,12 +22,7 @@ values (@Name, @Notes, @Options, @AdditionalDataDef, @IsArchived, @CreatedBy, @L
 
         private const string _UPDATE =
 @"update Surveys
-set Name = @Name, Notes = @Notes, Options = @Options, AdditionalDataDef = @AdditionalDataDef, LastUpdatedBy = @LastUpdatedBy, LastUpdatedAt = @LastUpdatedAt
-where SurveyID = @SurveyID";
-
-        private const string _SETARCHIVED =
-@"update Surveys
-set IsArchived = @IsArchived
+set Name = @Name, Notes = @Notes, Options = @Options, AdditionalDataDef = @AdditionalDataDef, IsArchived = @IsArchived, LastUpdatedBy = @LastUpdatedBy, LastUpdatedAt = @LastUpdatedAt
 where SurveyID = @SurveyID";
 
         private const string _DELETERECORDS =
@@ -84,9 +79,9 @@ where SurveyID = @SurveyID";
         }
 
         /// <summary>
-        /// IsArchived is changed by SetArchived only; CreatedBy is kept.
+        /// CreatedBy is kept.
         /// </summary>
-        public static void Update(IDbTransaction trx, Int32 surveyID, String name, String notes, String options, String additionalDataDef, String lastUpdatedBy, DateTime lastUpdatedAt)
+        public static void Update(IDbTransaction trx, Int32 surveyID, String name, String notes, String options, String additionalDataDef, Boolean isArchived, String lastUpdatedBy, DateTime lastUpdatedAt)
         {
             XParam[] p =
             {
@@ -95,20 +90,11 @@ where SurveyID = @SurveyID";
                 new XParamString("@Notes", notes, true),
                 new XParamString("@Options", options, true),
                 new XParamString("@AdditionalDataDef", additionalDataDef, true),
+                new XParamBool("@IsArchived", isArchived),
                 new XParamString("@LastUpdatedBy", lastUpdatedBy, true),
                 new XParamDateTime("@LastUpdatedAt", lastUpdatedAt)
             };
             DBHelper.ExecuteNonQuery(trx, _UPDATE, p);
-        }
-
-        public static void SetArchived(IDbTransaction trx, Int32 surveyID, Boolean isArchived)
-        {
-            XParam[] p =
-            {
-                new XParamInt("@SurveyID", surveyID),
-                new XParamBool("@IsArchived", isArchived)
-            };
-            DBHelper.ExecuteNonQuery(trx, _SETARCHIVED, p);
         }
 
         /// <summary>

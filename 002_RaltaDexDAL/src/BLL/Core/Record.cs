@@ -96,7 +96,11 @@ namespace RaltaDex.BLL.Core
                     if (DateOfBirth.HasValue && Date.HasValue)
                         _anthroResult = AnthroComputation.GetAnthroResult(DateOfBirth.Value, Date.Value, Sex, Weight, Height, IsRecumbent, HasOedema ?? false);
                     else if (Age.HasValue)
+                    {
                         _anthroResult = AnthroComputation.GetAnthroResult(AnthroComputation.MonthsToDays(Age.Value), Sex, Weight, Height, IsRecumbent, HasOedema ?? false);
+                        // The age as given: 12 months give 365 days, which are 11.99 months.
+                        _anthroResult.AgeInMonths = Age.Value;
+                    }
                     else
                         _anthroResult = new AnthropometricResult { Sex = Sex, AgeInMonths = AnthroComputation.NA, Weight = AnthroComputation.NA, LengthOrHeightAdjusted = AnthroComputation.NA, BMI = AnthroComputation.NA };
                 }

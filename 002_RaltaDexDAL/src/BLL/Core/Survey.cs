@@ -86,8 +86,7 @@ namespace RaltaDex.BLL.Core
 
         internal override void Update(IDbTransaction trx)
         {
-            DAL.Core.Surveys.Update(trx, SurveyID, Name, Notes, Options.GetXML(), VariableDescriptor.ListToXML(AdditionalDataDef), LastUpdatedBy, LastUpdatedAt);
-            DAL.Core.Surveys.SetArchived(trx, SurveyID, IsArchived);
+            DAL.Core.Surveys.Update(trx, SurveyID, Name, Notes, Options.GetXML(), VariableDescriptor.ListToXML(AdditionalDataDef), IsArchived, LastUpdatedBy, LastUpdatedAt);
         }
 
         /// <summary>Deletes the records too.</summary>

@@ -1,7 +1,7 @@
 using System;
 using System.Data;
 using System.IO;
-using RaltaDex.DAL;
+using RaltaDex.BLL.Core;
 
 namespace RaltaDex.BLL.Reference
 {
@@ -15,9 +15,7 @@ namespace RaltaDex.BLL.Reference
         public static void Load(string fileName, int fieldCount, Action<IDbTransaction, string[]> add)
         {
             string[] lines = File.ReadAllLines(fileName);
-            IDbConnection con;
-            IDbTransaction trx = DBHelper.GetNewTransaction(out con);
-            try
+            Run(trx =>
             {
                 for (int i = 0; i < lines.Length; i++)
                 {
@@ -30,22 +28,13 @@ namespace RaltaDex.BLL.Reference
                         throw new FormatException(string.Format("{0}, line {1}: {2} field(s) separated by ';' expected.", fileName, i + 1, fieldCount));
                     add(trx, fields);
                 }
-                trx.Commit();
-            }
-            catch
-            {
-                trx.Rollback();
-                throw;
-            }
+            });
         }
 
-        /// <summary>Runs one statement set in a transaction of its own.</summary>
+        /// <summary>Runs work in a transaction of its own, rolled back on error.</summary>
         public static void Run(Action<IDbTransaction> work)
         {
-            IDbConnection con;
-            IDbTransaction trx = DBHelper.GetNewTransaction(out con);
-            work(trx);
-            trx.Commit();
+            BaseBusinessObject.Apply(work, delegate { });
         }
     }
 }
