@@ -9,14 +9,12 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.cons
 # A temporary home for the tests: the settings, the log and the file dialog's memory go there.
 export HOME=$(mktemp -d)
 trap 'rm -rf "$HOME"' EXIT
-status=0
-out=$(mktemp)
+out="$HOME/out"
 for t in tests/RaltaDexDAL.Tests/bin/Debug/net48/RaltaDexDAL.Tests.dll tests/RaltaDexPC.Tests/bin/Debug/net48/RaltaDexPC.Tests.dll; do
-    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$t" -noshadow -parallel none | tee "$out" || status=1
+    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$t" -noshadow -parallel none | tee "$out"
     total=$(grep -oP 'Total: \K[0-9]+' "$out" | tail -1); failed=$(grep -oP 'Failed: \K[0-9]+' "$out" | tail -1)
     [ -z "$total" ] && failed=1
     passed_all=$((${passed_all:-0} + ${total:-0} - ${failed:-0})); failed_all=$((${failed_all:-0} + ${failed:-0}))
 done
 echo "${passed_all} passed, ${failed_all} failed"
-[ "$failed_all" -eq 0 ] || status=1
-exit $status
+[ "$failed_all" -eq 0 ]

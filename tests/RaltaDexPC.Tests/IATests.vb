@@ -133,22 +133,13 @@ Public Class IATests
 
     <Fact>
     Public Sub TheOptionsDialogWritesIAAutoIDAndSavesIt()
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
-        Try
-            Program.AppSettings = New Config()
-            ShowModal(New IAOptionsDialog(), Sub(f)
-                                                 Assert.True(Find(Of RadioButton)(f, "rbAutoID").Checked)
-                                                 Find(Of RadioButton)(f, "rbManualID").Checked = True
-                                                 Click(f, "btnOK")
-                                             End Sub)
-            Assert.False(Program.AppSettings.IAAutoID)
-            Assert.StartsWith(folder, Config.FileName)
-            Assert.False(Config.Load().IAAutoID)
-        Finally
-            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Nothing)
-            Program.AppSettings = New Config()
-        End Try
+        ShowModal(New IAOptionsDialog(), Sub(f)
+                                             Assert.True(Find(Of RadioButton)(f, "rbAutoID").Checked)
+                                             Find(Of RadioButton)(f, "rbManualID").Checked = True
+                                             Click(f, "btnOK")
+                                         End Sub)
+        Assert.False(Program.AppSettings.IAAutoID)
+        Assert.False(Config.Load().IAAutoID)
     End Sub
 
 End Class

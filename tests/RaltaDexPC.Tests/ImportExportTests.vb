@@ -13,7 +13,7 @@ Imports RaltaDex.PC.Forms
 ''' same calls: the parser of the extension, the mapping dialog's pre-selected Mappings, then the Survey calls.
 ''' </summary>
 Public Class ImportExportTests
-    Implements IDisposable
+    Inherits DatabaseTest
 
     ' The flat files: CLUSTER, SEX, AGE, WEIGHT, HEIGHT map onto record fields, VILLAGE becomes an additional
     ' variable. The third row is written as deleted in .rec and .dbf and left out of .txt and .csv.
@@ -24,13 +24,6 @@ Public Class ImportExportTests
         New String() {"2", "2", "40", "14.8", "98.1", "South"},
         New String() {"3", "f", "30", "12", "90", "Deleted"}}
     Private ReadOnly _dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-
-    ' z-scores need the growth tables: each test opens its own copy of the shipped database.
-    Public Sub New()
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), Path.Combine(_dir, "RaltaDex.db"))
-        DAL.DBHelper.DisposeConnection()
-        Database.Open(Path.Combine(_dir, "RaltaDex.db"))
-    End Sub
 
     <Theory>
     <InlineData(".txt")>
@@ -175,8 +168,8 @@ Public Class ImportExportTests
         Return String.Concat(row.Select(Function(v, i) v.PadRight(_widths(i))))
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        DAL.DBHelper.DisposeConnection()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         Directory.Delete(_dir, True)
     End Sub
 

@@ -289,4 +289,17 @@ Public Class NSMainTests
         Assert.Equal("Kara", Cell(0, "Village"))
     End Sub
 
+    <Fact>
+    Public Sub AnsweringNoToTheSavePromptShowsTheStoredSurvey()
+        NewSurvey("Stored")
+        AddRecord(New Date(2024, 6, 10), Nothing, 11.2D, 86.5D)
+        Run(_main, "tsbSurveySave_Click")
+        Field(Of TextBox)(_main, "txtSurveyName").Text = "Renamed"
+        AnswerMessageBox(DialogResult.No) ' NSMain_SaveSurvey
+        Run(_main, "tsbSurveyArchive_Click") ' nothing checked: the survey stays open
+        AssertAnswered()
+        Assert.Equal("Stored", Field(Of TextBox)(_main, "txtSurveyName").Text)
+        Assert.Same(Field(Of Survey)(_main, "_currentSurvey").Records(0), Field(Of List(Of Record))(_main, "_records")(0))
+    End Sub
+
 End Class

@@ -8,9 +8,8 @@ Imports RaltaDex.PC.Forms
 ''' its default button (Yes, OK).
 ''' </summary>
 Public Class SettingsDialogTests
-    Implements IDisposable
+    Inherits DatabaseTest
 
-    Private ReadOnly _db As String = Path.GetTempFileName()
     Private ReadOnly _dialog As SettingsDialog
     Private ReadOnly _files As New Queue(Of String)
     Private ReadOnly _written As New List(Of String)
@@ -21,9 +20,6 @@ Public Class SettingsDialogTests
     Private _answered As Form
 
     Public Sub New()
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RaltaDex.db"), _db, True)
-        RaltaDex.BLL.Database.Open(_db)
-        Program.AppSettings = New Config()
         _dialog = New SettingsDialog()
         _dialog.Show()
         _answer.Start()
@@ -125,12 +121,13 @@ Public Class SettingsDialogTests
         Assert.Equal(If(warned, 1, 0), _boxes.Count)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         _answer.Dispose()
         _dialog.Dispose()
-        For Each f As String In _written.Concat({_db})
+        For Each f As String In _written
             File.Delete(f)
         Next
+        MyBase.Dispose()
     End Sub
 
 End Class

@@ -6,21 +6,9 @@ Namespace Controls
     Public Class NumericUpDownX
         Inherits NumericUpDown
 
-        Private _isNullable As Boolean
         Private _isNull As Boolean
 
         Public Property IsNullable As Boolean
-            Get
-                Return _isNullable
-            End Get
-            Set(ByVal value As Boolean)
-                _isNullable = value
-                If Not value AndAlso _isNull Then
-                    _isNull = False
-                    Me.UpdateEditText()
-                End If
-            End Set
-        End Property
 
         ''' <summary>
         ''' Shadows the base Value: Nothing when the field is empty. Setting Nothing on a field that
@@ -41,7 +29,7 @@ Namespace Controls
                     Else
                         MyBase.Value = value.Value
                     End If
-                ElseIf _isNullable AndAlso Not _isNull Then
+                ElseIf IsNullable AndAlso Not _isNull Then
                     _isNull = True
                     Me.UpdateEditText()
                     Me.OnValueChanged(EventArgs.Empty)
@@ -67,7 +55,7 @@ Namespace Controls
         ''' An emptied nullable field becomes Nothing; typed text gives the field a value again.
         ''' </summary>
         Protected Overrides Sub ValidateEditText()
-            If _isNullable AndAlso Me.Text.Trim().Length = 0 Then
+            If IsNullable AndAlso Me.Text.Trim().Length = 0 Then
                 Me.Value = Nothing
             ElseIf _isNull Then
                 Dim typed As Decimal

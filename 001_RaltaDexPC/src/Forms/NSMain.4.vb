@@ -29,6 +29,8 @@ Namespace Forms
                 End If
             ElseIf answer = DialogResult.No AndAlso Me._currentSurvey.State <> BaseBusinessObject.DataState.Created Then
                 Me._currentSurvey.DiscardDataChanges()
+                ' Some callers keep the survey open: the panel shows the stored values again.
+                Me.OpenSurvey(Me._currentSurvey)
             End If
             Return answer
         End Function

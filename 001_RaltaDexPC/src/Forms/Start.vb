@@ -42,6 +42,17 @@ Namespace Forms
         End Sub
 
         ''' <summary>
+        ''' The parts are closed first, so that each can offer to save; one left open keeps the program open.
+        ''' </summary>
+        Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                If f IsNot Me Then f.Close()
+            Next
+            e.Cancel = Application.OpenForms.Count > 1
+            MyBase.OnFormClosing(e)
+        End Sub
+
+        ''' <summary>
         ''' Opens the help page of a topic ("AC", "IA", "NS" or "Start").
         ''' </summary>
         Public Shared Sub ShowHelp(ByVal topic As String)
