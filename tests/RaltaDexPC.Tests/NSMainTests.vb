@@ -302,4 +302,28 @@ Public Class NSMainTests
         Assert.Same(Field(Of Survey)(_main, "_currentSurvey").Records(0), Field(Of List(Of Record))(_main, "_records")(0))
     End Sub
 
+    <Fact>
+    Public Sub ImportWithTheLastRecordSelectedShowsTheImportedSurvey()
+        NewSurvey("Four")
+        For i As Integer = 1 To 4
+            AddRecord(New Date(2024, i, 10), Nothing, 10D + i, 80D + i)
+        Next
+        Run(_main, "tsbSurveySave_Click")
+        Grid().CurrentCell = Grid().Rows(3).Cells(0)
+        Dim fileName As String = IO.Path.Combine(IO.Path.GetTempPath(), "imported.txt")
+        IO.File.WriteAllLines(fileName, {"SEX" & vbTab & "AGE" & vbTab & "WEIGHT", "1" & vbTab & "24" & vbTab & "11.2", "2" & vbTab & "30" & vbTab & "12"})
+        ' The file dialog: the name typed into its combo, then Open.
+        Answer(Of Form)(Sub(f)
+                            f.ActiveControl.Text = fileName
+                            f.AcceptButton.PerformClick()
+                        End Sub)
+        Answer(Of NSImportDialog)(Sub(d) d.AcceptButton.PerformClick())
+        Run(_main, "importFromFileToolStripMenuItem_Click")
+        IO.File.Delete(fileName)
+        AssertAnswered()
+        Assert.Equal({"Four"}, Field(Of CheckedListBox)(_main, "clbSurveys").Items.Cast(Of String)())
+        Assert.Equal("imported", Field(Of TextBox)(_main, "txtSurveyName").Text)
+        Assert.Equal(2, Grid().RowCount)
+    End Sub
+
 End Class

@@ -46,4 +46,24 @@ Public Class NumericUpDownXTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EmptiedFieldLeftOnAFormHasNoValue()
+        Using form As New Form(), nud As New NumericUpDownX(), other As New TextBox()
+            nud.IsNullable = True
+            nud.DecimalPlaces = 1
+            nud.Value = 8.4D
+            other.Top = 40
+            form.Controls.AddRange({nud, other})
+            form.Show()
+            Dim changes As Integer = 0
+            AddHandler nud.ValueChanged, Sub() changes += 1
+            nud.Focus()
+            nud.Controls.OfType(Of TextBox)().Single().Text = String.Empty
+            other.Focus()
+            Application.DoEvents()
+            Assert.Null(nud.Value)
+            Assert.Equal(1, changes)
+        End Using
+    End Sub
+
 End Class

@@ -38,10 +38,10 @@ Namespace Controls
         End Property
 
         Protected Overrides Sub UpdateEditText()
-            If _isNull AndAlso Me.UserEdit Then
+            If Me.UserEdit AndAlso (_isNull OrElse (IsNullable AndAlso Me.Text.Trim().Length = 0)) Then
                 ' mono updates the text of a field being left before validating it: text typed
-                ' into an empty field is validated, not wiped. Cleared first: text that is no number
-                ' comes back here from ValidateEditText.
+                ' into an empty field, or a field emptied, is validated, not given the old value back.
+                ' Cleared first: text that is no number comes back here from ValidateEditText.
                 Me.UserEdit = False
                 Me.ValidateEditText()
             ElseIf _isNull Then

@@ -118,6 +118,9 @@ Namespace Forms
         ''' Closes the open survey: empty fields, no records, no additional-data columns.
         ''' </summary>
         Private Sub ResetRightPanel()
+            ' Emptied first: the grid enters another row while its rows go, and that row's record is
+            ' shown until _currentRecord is cleared below.
+            Me.dgvRecords.RowCount = 0
             Me._currentSurvey = Nothing
             Me._currentRecord = Nothing
             Me._suspendEvents = True
@@ -126,7 +129,6 @@ Namespace Forms
             Me._suspendEvents = False
             Me.lblSurveyTitle.Text = Resources.Texts.NSMain_SurveyTitleNone
             Me._records = New List(Of Record)
-            Me.dgvRecords.RowCount = 0
             While Me.dgvRecords.Columns.Count > _INITIALCOLUMNCOUNT
                 Me.dgvRecords.Columns.RemoveAt(_INITIALCOLUMNCOUNT)
             End While

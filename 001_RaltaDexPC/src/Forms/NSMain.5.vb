@@ -8,7 +8,9 @@ Namespace Forms
     ''' </summary>
     Partial Public Class NSMain
 
-        Private Shared ReadOnly _GROUPCOLORS As Color() = {Color.Blue, Color.Red, Color.Green, Color.DarkOrange, Color.Purple, Color.Brown, Color.Teal, Color.Magenta}
+        Private Shared ReadOnly _GROUPCOLORS As Color() = {Color.Blue, Color.Red, Color.Green, Color.DarkOrange, Color.Purple, Color.Brown, Color.Teal, Color.Magenta,
+                                                                Color.Olive, Color.Navy, Color.Crimson, Color.DarkCyan, Color.Goldenrod, Color.SlateBlue, Color.DeepPink,
+                                                                Color.ForestGreen, Color.Chocolate, Color.MediumVioletRed, Color.SteelBlue, Color.DarkKhaki, Color.Black}
 
         ''' <summary>
         ''' The records whose z-scores are in _zScores, in the same order.

@@ -174,6 +174,7 @@ Partial Public Class NSRecordDialog
 		Me._dobPrevDate = Me.dtpDateOfBirth.Value
 
 		Me.RefreshAge()
+		Me.ComputeBMI()
 	End Sub
 	Private _dobPrevDate As DateTime
 
