@@ -69,6 +69,19 @@ namespace RaltaDex.Tests
         }
 
         [Fact]
+        public void DeletingAChildRemovesItsAddress()
+        {
+            Child c = new Child { DisplayID = "1", Sex = Gender.Female, DateOfBirth = Dob };
+            c.Address.Place = "Kara";
+            c.ApplyDataChanges();
+            Assert.Equal(1, Addresses.CountSearchResults("Kara"));
+            BaseDataList<Child> all = Child.GetAllChildren();
+            all.RemoveWithDelete(all[0]);
+            all.ApplyDataChanges();
+            Assert.Equal(0, Addresses.CountSearchResults("Kara"));
+        }
+
+        [Fact]
         public void DiscardDataChangesReloadsTheChildAndItsVisits()
         {
             Child c = Stored("1", new DateTime(2022, 1, 1));

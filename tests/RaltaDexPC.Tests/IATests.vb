@@ -142,4 +142,87 @@ Public Class IATests
         Assert.False(Config.Load().IAAutoID)
     End Sub
 
+    ''' <summary>
+    ''' IAMain as Start opens it, with a new child filled in, not yet saved.
+    ''' </summary>
+    Private Shared Function OpenMainWithNewChild() As IAMain
+        Dim main As New IAMain()
+        main.Show()
+        Run(main, "NewChild")
+        Field(Of TextBox)(main, "txtFirstName").Text = "Ana"
+        Field(Of RadioButton)(main, "rbFemale").Checked = True
+        Field(Of DateTimePicker)(main, "dtpDateOfBirth").Value = Dob
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub IAMainStoresAChildAndItsVisitAndACancelledEditKeepsTheStoredWeight()
+        Using main As IAMain = OpenMainWithNewChild()
+            WhenShown(Function(f) TypeOf f Is IAVisitDialog, Sub(f)
+                                                                 Find(Of DateTimePicker)(f, "dtpDateOfVisit").Value = New Date(2023, 1, 10)
+                                                                 Find(Of Controls.NumericUpDownX)(f, "nudWeight").Value = 10.8D
+                                                                 Click(f, "btnSave")
+                                                             End Sub)
+            Run(main, "NewVisit")
+            Run(main, "SaveClick")
+            Field(Of ListView)(main, "lvVisits").Items(0).Selected = True
+            ' The chart button writes the weight into the visit before it draws.
+            WhenShown(Function(f) TypeOf f Is IAVisitDialog, Sub(f)
+                                                                 Find(Of Controls.NumericUpDownX)(f, "nudWeight").Value = 12D
+                                                                 WhenShown(Function(g) TypeOf g Is GraphDialog, Sub(g) g.Close())
+                                                                 Find(Of ToolStrip)(f, "toolStrip1").Items("tsbMMGraph").PerformClick()
+                                                                 Click(f, "btnCancel")
+                                                             End Sub)
+            Run(main, "OpenVisit")
+            Run(main, "SaveClick")
+        End Using
+        If _failure IsNot Nothing Then Throw New Exception("Failed inside the dialog", _failure)
+        Dim v As Visit = Child.GetAllChildren().Single().Visits.Single()
+        Assert.Equal(New Object() {New Date(2023, 1, 10), 10.8D}, New Object() {v.Date, v.Weight})
+    End Sub
+
+    <Fact>
+    Public Sub AVariableDefinedInIAMainIsOfferedByTheNextNewVisit()
+        Dim names As String() = Nothing
+        Using main As IAMain = OpenMainWithNewChild()
+            WhenShown(Function(f) TypeOf f Is AdditionalDataDialog, Sub(f)
+                                                                        Field(Of TextBox)(f, "txtName").Text = "Meals"
+                                                                        Run(f, "btnAdd_Click")
+                                                                        f.DialogResult = DialogResult.OK
+                                                                    End Sub)
+            Run(main, "EditAdditionalData")
+            WhenShown(Function(f) TypeOf f Is IAVisitDialog, Sub(f) names = Find(Of Panel)(f, "pnlAdditionalData").Controls.OfType(Of Label)().Select(Function(l) l.Text).ToArray())
+            Run(main, "NewVisit")
+        End Using
+        Assert.Equal({"Meals"}, names)
+        Assert.Equal("Meals", Config.Load().IAAdditionalDataTemplate.Single().Name)
+    End Sub
+
+    <Fact>
+    Public Sub AnAddressChosenFromTheSALBListsIsReadBackWithTheChild()
+        Dim file As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(file, {"PER;Peru"})
+        BLL.Reference.Country.LoadCountriesFromFile(file)
+        IO.File.WriteAllLines(file, {"PER;Lima;Barranco", "PER;Lima;Miraflores", "PER;Cusco;Wanchaq"})
+        BLL.Reference.SALB.LoadSALBFromFile(file, BLL.Reference.Country.GetCountries(False))
+        IO.File.Delete(file)
+        Program.AppSettings.AddressRefData = Config.AddressReference.UseSALB
+        Dim chosen As String() = {"Peru", "Lima", "Miraflores", "Calle 5"}
+        Dim names As String() = {"Country", "SALBLevel1", "SALBLevel2", "Place"}
+        Using main As IAMain = OpenMainWithNewChild()
+            Dim fields As Dictionary(Of String, Control) = Field(Of Dictionary(Of String, Control))(main, "_addressFields")
+            For i As Integer = 0 To 2
+                CType(fields(names(i)), ComboBox).SelectedItem = chosen(i)
+            Next
+            fields("Place").Text = chosen(3)
+            Run(main, "SaveClick")
+        End Using
+        Using main As New IAMain()
+            main.Show()
+            Field(Of ListBox)(main, "lstChildren").SelectedIndex = 0
+            Dim fields As Dictionary(Of String, Control) = Field(Of Dictionary(Of String, Control))(main, "_addressFields")
+            Assert.Equal(chosen, names.Select(Function(n) fields(n).Text))
+        End Using
+    End Sub
+
 End Class

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports RaltaDex.BLL
 Imports RaltaDex.BLL.Core
 Imports RaltaDex.PC.Controls
@@ -34,18 +33,6 @@ Public Class NSMainTests
         main.Show()
         Return main
     End Function
-
-    Private Shared Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
-        Return CType(owner.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), T)
-    End Function
-
-    ''' <summary>
-    ''' Calls a handler (sender Nothing, empty EventArgs) or a private method with the arguments given.
-    ''' </summary>
-    Private Shared Sub Run(ByVal owner As Object, ByVal name As String, ByVal ParamArray args As Object())
-        If args.Length = 0 Then args = {Nothing, EventArgs.Empty}
-        owner.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(owner, args)
-    End Sub
 
     ''' <summary>
     ''' The next modal window of that type is answered by the action.

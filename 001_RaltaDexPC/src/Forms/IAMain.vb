@@ -18,6 +18,9 @@ Namespace Forms
         Private ReadOnly dtpDateOfBirth As New DateTimePicker()
         Private ReadOnly lblNbVisits As New Label()
         Private ReadOnly lvVisits As New ListView()
+        ' The address fields by the Address property they show; a field filled from a list is a ComboBox.
+        Private ReadOnly _addressFields As New Dictionary(Of String, Control)
+        Private ReadOnly _countries As List(Of Reference.Country) = Reference.Country.GetCountries(True)
 
         Private _children As BaseDataList(Of Child)
         Private _currentChild As Child
@@ -26,7 +29,7 @@ Namespace Forms
 
         Public Sub New()
             Me.Text = "Individual assessment"
-            Me.ClientSize = New Size(820, 520)
+            Me.ClientSize = New Size(960, 620)
             Me.StartPosition = FormStartPosition.CenterScreen
             ' The stored visits read their additional data into the program's template.
             Visit.AdditionalDataTemplate = Program.AppSettings.IAAdditionalDataTemplate
@@ -51,6 +54,7 @@ Namespace Forms
             AddTool(ts, "Save", Properties.Resources.Mobile_Toolbar_Save, AddressOf SaveClick)
             AddTool(ts, "Cancel", Properties.Resources.Mobile_Toolbar_Cancel, AddressOf CancelChanges)
             AddTool(ts, "Options", Properties.Resources.Mobile_Toolbar_Options, Sub() Call New IAOptionsDialog().ShowDialog(Me))
+            AddTool(ts, "Additional data", Nothing, AddressOf EditAdditionalData)
             AddTool(ts, "Help", Properties.Resources.Mobile_Help_16, Sub() Start.ShowHelp("IA"))
             Me.Controls.Add(ts)
 
@@ -65,12 +69,30 @@ Namespace Forms
             pnlChild.Controls.Add(rbFemale)
             dtpDateOfBirth.Format = DateTimePickerFormat.Short
             AddField(Resources.Texts._Reports_DateOfBirth, dtpDateOfBirth, 130)
-            lblNbVisits.SetBounds(10, 175, 100, 20)
+            ' The address: lists or typed text, as the settings' address reference data say.
+            Dim refData As Integer = Program.AppSettings.AddressRefData
+            Dim lists As Integer = If(refData = Config.AddressReference.UseLists, Program.AppSettings.AddressLists, 0)
+            Dim salb As Boolean = refData = Config.AddressReference.UseSALB
+            AddAddressField("StreetInfo", "Street", Nothing)
+            AddAddressField("Place", "Place", Nothing)
+            AddAddressField("ZIP", "ZIP", Nothing)
+            AddAddressField("District", "District", If((lists And 8) = 8, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.District, True), Nothing))
+            AddAddressField("Province", "Province", If((lists And 4) = 4, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.Province, True), Nothing))
+            AddAddressField("StateName", "State", If((lists And 2) = 2, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.State, True), Nothing))
+            AddAddressField("Country", Resources.Texts._Reports_Country, If(salb OrElse (lists And 1) = 1, _countries.Select(Function(c) c.Name).ToList(), Nothing))
+            If salb Then
+                AddAddressField("SALBLevel1", "SALB level 1", New List(Of String))
+                AddAddressField("SALBLevel2", "SALB level 2", New List(Of String))
+            End If
+            AddAddressField("PhoneNumber", "Phone", Nothing)
+            AddAddressField("Email", "Email", Nothing)
+
+            lblNbVisits.SetBounds(10, 335, 100, 20)
             pnlChild.Controls.Add(lblNbVisits)
             AddButton("New visit", 120, AddressOf NewVisit)
             AddButton("Open", 220, AddressOf OpenVisit)
             AddButton("Delete", 320, AddressOf DeleteVisits)
-            lvVisits.SetBounds(10, 200, 560, 280)
+            lvVisits.SetBounds(10, 360, 690, 230)
             lvVisits.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
             lvVisits.View = View.Details
             lvVisits.FullRowSelect = True
@@ -101,11 +123,11 @@ Namespace Forms
             ts.Items.Add(button)
         End Sub
 
-        Private Sub AddField(ByVal text As String, ByVal field As Control, ByVal top As Integer)
+        Private Sub AddField(ByVal text As String, ByVal field As Control, ByVal top As Integer, Optional ByVal left As Integer = 10)
             Dim label As New Label()
             label.Text = text
-            label.SetBounds(10, top + 3, 120, 20)
-            field.SetBounds(140, top, 200, 22)
+            label.SetBounds(left, top + 3, 120, 20)
+            field.SetBounds(left + 130, top, 200, 22)
             pnlChild.Controls.Add(label)
             pnlChild.Controls.Add(field)
         End Sub
@@ -113,9 +135,30 @@ Namespace Forms
         Private Sub AddButton(ByVal text As String, ByVal left As Integer, ByVal onClick As EventHandler)
             Dim button As New Button()
             button.Text = text
-            button.SetBounds(left, 170, 90, 25)
+            button.SetBounds(left, 330, 90, 25)
             AddHandler button.Click, onClick
             pnlChild.Controls.Add(button)
+        End Sub
+
+        ''' <summary>
+        ''' An address field in the right column: a drop-down of the names given (and an empty entry), else a text box.
+        ''' </summary>
+        Private Sub AddAddressField(ByVal name As String, ByVal text As String, ByVal items As IList)
+            Dim field As Control = New TextBox()
+            If items IsNot Nothing Then
+                Dim combo As New ComboBox()
+                combo.DropDownStyle = ComboBoxStyle.DropDownList
+                combo.Items.Add(String.Empty)
+                For Each item As String In items
+                    combo.Items.Add(item)
+                Next
+                AddHandler combo.SelectedIndexChanged, AddressOf AddressFieldChanged
+                field = combo
+            Else
+                AddHandler field.TextChanged, AddressOf AddressFieldChanged
+            End If
+            AddField(text, field, 10 + 26 * _addressFields.Count, 360)
+            _addressFields.Add(name, field)
         End Sub
 
 #End Region
@@ -154,6 +197,11 @@ Namespace Forms
             rbMale.Checked = stored AndAlso c.Sex = Gender.Male
             rbFemale.Checked = stored AndAlso c.Sex = Gender.Female
             dtpDateOfBirth.Value = c.DateOfBirth
+            ' The SALB lists follow the country and the first level, which come before them.
+            For Each field As KeyValuePair(Of String, Control) In _addressFields
+                SetFieldText(field.Value, CStr(CallByName(c.Address, field.Key, CallType.Get)))
+                If field.Key = "Country" OrElse field.Key = "SALBLevel1" Then RefillSALB()
+            Next
             _suspendEvents = False
             ShowVisits()
         End Sub
@@ -166,6 +214,56 @@ Namespace Forms
             If rbMale.Checked Then _currentChild.Sex = Gender.Male
             If rbFemale.Checked Then _currentChild.Sex = Gender.Female
             _currentChild.DateOfBirth = dtpDateOfBirth.Value
+        End Sub
+
+        Private Sub AddressFieldChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If _suspendEvents Then Exit Sub
+            Dim name As String = _addressFields.First(Function(f) f.Value Is sender).Key
+            CallByName(_currentChild.Address, name, CallType.Let, Utils.TextToNullableString(CType(sender, Control).Text.Trim()))
+            If name = "Country" OrElse name = "SALBLevel1" Then RefillSALB()
+        End Sub
+
+        ''' <summary>
+        ''' A drop-down selects the entry of the text (the empty one when it has none).
+        ''' </summary>
+        Private Shared Sub SetFieldText(ByVal field As Control, ByVal text As String)
+            Dim combo As ComboBox = TryCast(field, ComboBox)
+            If combo Is Nothing Then
+                field.Text = text
+            Else
+                combo.SelectedIndex = Math.Max(0, combo.Items.IndexOf(If(text, String.Empty)))
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' With SALB: level 1 lists the chosen country's boundaries, level 2 those of the chosen level 1.
+        ''' </summary>
+        Private Sub RefillSALB()
+            If Not _addressFields.ContainsKey("SALBLevel1") Then Exit Sub
+            Dim country As Reference.Country = _countries.Find(Function(c) c.Name = _addressFields("Country").Text)
+            Dim level1 As New List(Of Reference.SALB.Level1)
+            If country IsNot Nothing Then level1.AddRange(Reference.SALB.Level1.GetBoundaries(country.CountryID, True).Cast(Of Reference.SALB.Level1)())
+            SetItems("SALBLevel1", level1.Select(Function(l) l.Name))
+            Dim chosen As Reference.SALB.Level1 = level1.Find(Function(l) l.Name = _addressFields("SALBLevel1").Text)
+            Dim level2 As IEnumerable(Of Reference.SALB.Level2) = New Reference.SALB.Level2() {}
+            If chosen IsNot Nothing Then level2 = Reference.SALB.Level2.GetBoundaries(country.CountryID, chosen.Level1ID, True).Cast(Of Reference.SALB.Level2)()
+            SetItems("SALBLevel2", level2.Select(Function(l) l.Name))
+        End Sub
+
+        ''' <summary>
+        ''' New entries for a drop-down; the chosen one stays chosen if it is among them, else the field is emptied.
+        ''' </summary>
+        Private Sub SetItems(ByVal name As String, ByVal items As IEnumerable(Of String))
+            Dim combo As ComboBox = CType(_addressFields(name), ComboBox)
+            Dim text As String = combo.Text
+            Dim suspended As Boolean = _suspendEvents
+            _suspendEvents = True
+            combo.Items.Clear()
+            combo.Items.Add(String.Empty)
+            combo.Items.AddRange(items.ToArray())
+            SetFieldText(combo, text)
+            _suspendEvents = suspended
+            If Not suspended Then CallByName(_currentChild.Address, name, CallType.Let, Utils.TextToNullableString(combo.Text))
         End Sub
 
         Private Sub lstChildren_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -249,7 +347,7 @@ Namespace Forms
             lvVisits.Items.Clear()
             If _currentChild IsNot Nothing Then
                 For Each v As Visit In _currentChild.Visits
-                    Dim item As New ListViewItem(New String() {v.Date.ToShortDateString(), CStr(v.Weight), CStr(v.Height)})
+                    Dim item As New ListViewItem(New String() {v.Date.ToShortDateString(), v.Weight.ToString(), v.Height.ToString()})
                     item.Tag = v
                     lvVisits.Items.Add(item)
                 Next
@@ -274,10 +372,20 @@ Namespace Forms
             End Using
         End Sub
 
+        ''' <summary>
+        ''' The dialog's chart button writes the fields into the visit, so a stored visit is read back when the
+        ''' dialog is cancelled.
+        ''' </summary>
         Private Sub OpenVisit(ByVal sender As Object, ByVal e As EventArgs)
             If lvVisits.SelectedItems.Count = 0 Then Exit Sub
-            Using dialog As New IAVisitDialog(_currentChild, CType(lvVisits.SelectedItems(0).Tag, Visit))
-                If dialog.ShowDialog(Me) = DialogResult.OK Then VisitsChanged()
+            Dim v As Visit = CType(lvVisits.SelectedItems(0).Tag, Visit)
+            Using dialog As New IAVisitDialog(_currentChild, v)
+                If dialog.ShowDialog(Me) = DialogResult.OK Then
+                    VisitsChanged()
+                ElseIf v.State <> BaseBusinessObject.DataState.Created Then
+                    v.DiscardDataChanges()
+                    ShowVisits()
+                End If
             End Using
         End Sub
 
@@ -290,6 +398,18 @@ Namespace Forms
         End Sub
 
 #End Region
+
+        ''' <summary>
+        ''' Edits the additional variables of the visits; the next new visit offers them.
+        ''' </summary>
+        Private Sub EditAdditionalData(ByVal sender As Object, ByVal e As EventArgs)
+            Using dialog As New AdditionalDataDialog(Program.AppSettings.IAAdditionalDataTemplate)
+                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Program.AppSettings.IAAdditionalDataTemplate = dialog.EditedData
+                Visit.AdditionalDataTemplate = dialog.EditedData
+                Program.AppSettings.Save()
+            End Using
+        End Sub
 
     End Class
 End Namespace

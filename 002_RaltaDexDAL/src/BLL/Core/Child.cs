@@ -14,6 +14,8 @@ namespace RaltaDex.BLL.Core
         private DateTime _dateOfBirth = DateTime.Today;
         // Read from the database on first use.
         private BaseDataList<Visit> _visits;
+        private int? _addressID;
+        private Address _address;
 
         /// <summary>A new child, born today until told otherwise.</summary>
         public Child() { }
@@ -39,6 +41,17 @@ namespace RaltaDex.BLL.Core
             {
                 string name = (FirstName + " " + LastName).Trim();
                 return name.Length > 0 ? name : DisplayID;
+            }
+        }
+
+        /// <summary>Read on first use; a child without one gets a new, empty address.</summary>
+        public Address Address
+        {
+            get
+            {
+                if (_address == null)
+                    _address = _addressID.HasValue ? new Address(this, DAL.Core.Addresses.Get(_addressID.Value).Rows[0]) : new Address(this);
+                return _address;
             }
         }
 
@@ -96,35 +109,41 @@ namespace RaltaDex.BLL.Core
             _sex = Convert.ToBoolean(row["Sex"]) ? Gender.Male : Gender.Female;
             _dateOfBirth = Convert.ToDateTime(row["DateOfBirth"]);
             _notes = DBHelper.GetNullableString(row["Notes"]);
+            _addressID = DBHelper.GetNullableInt(row["AddressID"]);
             LoadStored(row);
         }
 
         internal override void Insert(IDbTransaction trx)
         {
-            ChildID = DAL.Core.Children.Add(trx, DisplayID, FirstName, LastName, Sex == Gender.Male, DateOfBirth, null, null, Notes, CreatedBy, LastUpdatedAt);
+            ChildID = DAL.Core.Children.Add(trx, DisplayID, FirstName, LastName, Sex == Gender.Male, DateOfBirth, Address.AddressID, null, Notes, CreatedBy, LastUpdatedAt);
         }
 
         internal override void Update(IDbTransaction trx)
         {
-            DAL.Core.Children.Update(trx, ChildID, DisplayID, FirstName, LastName, Sex == Gender.Male, DateOfBirth, null, null, Notes, LastUpdatedBy, LastUpdatedAt);
+            DAL.Core.Children.Update(trx, ChildID, DisplayID, FirstName, LastName, Sex == Gender.Male, DateOfBirth, Address.AddressID, null, Notes, LastUpdatedBy, LastUpdatedAt);
         }
 
-        /// <summary>Deletes the visits too.</summary>
+        /// <summary>Deletes the visits and the address too.</summary>
         internal override void Delete(IDbTransaction trx)
         {
             DAL.Core.Children.Delete(trx, ChildID);
+            DAL.Core.Addresses.DeleteOrphans(trx);
         }
 
-        /// <summary>The stored fields; the visits are read again on next use.</summary>
+        /// <summary>The stored fields; the visits and the address are read again on next use.</summary>
         internal override void Reload()
         {
             Load(DAL.Core.Children.Get(ChildID).Rows[0]);
             _visits = null;
+            _address = null;
         }
 
-        /// <summary>The child first (a new one gets its ChildID), then its visits.</summary>
+        /// <summary>The address of a new or changed child first (a new one gets its AddressID), the child
+        /// (a new one gets its ChildID), then its visits.</summary>
         internal override void Save(IDbTransaction trx)
         {
+            if (State == DataState.Created || State == DataState.Modified)
+                Address.Save(trx);
             base.Save(trx);
             if (State != DataState.Deleted && _visits != null)
                 _visits.Save(trx);
@@ -135,6 +154,8 @@ namespace RaltaDex.BLL.Core
             base.AcceptChanges();
             if (_visits != null)
                 _visits.AcceptChanges();
+            if (_address != null)
+                _address.AcceptChanges();
         }
     }
 }
