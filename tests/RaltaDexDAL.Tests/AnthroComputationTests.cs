@@ -111,7 +111,8 @@ namespace RaltaDex.Tests
             try
             {
                 decimal z = AtDays(400, Gender.Female, 9m, null).GetZScore(Indicator.WeightForAge);
-                DAL.DBHelper.ExecuteScalar("update AnthroStd_Weight4Age set M = M * 2 where Sex = 0 and Age = 400", null);
+                DAL.DBHelper.ExecuteScalar("update AnthroStd_Weight4Age set M = M * 2 where Sex = @Sex and Age = @Age",
+                    new DAL.XParam[] { new DAL.XParamBool("@Sex", false), new DAL.XParamInt("@Age", 400) });
                 Assert.Equal(z, AtDays(400, Gender.Female, 9m, null).GetZScore(Indicator.WeightForAge));
                 Database.CacheReferenceData = false;
                 Assert.NotEqual(z, AtDays(400, Gender.Female, 9m, null).GetZScore(Indicator.WeightForAge));

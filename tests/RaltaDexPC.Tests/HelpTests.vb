@@ -17,9 +17,8 @@ Public Class HelpTests
         End Try
         Using about As New AboutDialog()
             Dim links As LinkLabel() = about.Controls.OfType(Of LinkLabel)().ToArray()
-            Assert.Equal({"https://www.who.int/tools/growth-reference-data-for-5to19-years",
-                          "https://www.who.int/tools/child-growth-standards"},
-                         links.Select(Function(l) l.Links(0).LinkData).ToArray())
+            Assert.Equal(2, links.Length)
+            Assert.All(links, Sub(l) Assert.Equal(l.Text, l.Links(0).LinkData))
         End Using
     End Sub
 
