@@ -27,11 +27,11 @@ Namespace Forms
             cbType.Items.AddRange([Enum].GetNames(GetType(VariableType)))
             cbType.SelectedIndex = 0
             cbType.SetBounds(198, 207, 90, 21)
-            Dim btnAdd As Button = NewButton("Add", 294, 206, AddressOf btnAdd_Click)
+            Dim btnAdd As Button = NewButton(Resources.Texts._Label_Add, 294, 206, AddressOf btnAdd_Click)
             btnAdd.Width = 54
-            NewButton("Remove", 12, 265, AddressOf btnRemove_Click)
-            NewButton("OK", 192, 265, Nothing).DialogResult = DialogResult.OK
-            NewButton("Cancel", 273, 265, Nothing).DialogResult = DialogResult.Cancel
+            NewButton(Resources.Texts._Label_Remove, 12, 265, AddressOf btnRemove_Click)
+            NewButton(Resources.Texts._Label_OK, 192, 265, Nothing).DialogResult = DialogResult.OK
+            NewButton(Resources.Texts._Label_Cancel, 273, 265, Nothing).DialogResult = DialogResult.Cancel
             Me.Controls.AddRange(New Control() {lstVariables, txtName, cbType})
             Me.AcceptButton = btnAdd
             RefreshList()

@@ -28,7 +28,7 @@ Namespace Forms
         Private _suspendEvents As Boolean
 
         Public Sub New()
-            Me.Text = "Individual assessment"
+            Me.Text = Resources.Texts._Label_IA
             Me.ClientSize = New Size(960, 620)
             Me.StartPosition = FormStartPosition.CenterScreen
             ' The stored visits read their additional data into the program's template.
@@ -49,16 +49,16 @@ Namespace Forms
             left.Controls.Add(title)
             Me.Controls.Add(left)
             Dim ts As New ToolStrip()
-            AddTool(ts, "New child", Properties.Resources.Mobile_Toolbar_AddNew, AddressOf NewChild)
-            AddTool(ts, "Delete", Properties.Resources.Mobile_Toolbar_Delete, AddressOf DeleteChild)
-            AddTool(ts, "Save", Properties.Resources.Mobile_Toolbar_Save, AddressOf SaveClick)
-            AddTool(ts, "Cancel", Properties.Resources.Mobile_Toolbar_Cancel, AddressOf CancelChanges)
-            AddTool(ts, "Options", Properties.Resources.Mobile_Toolbar_Options, Sub() Call New IAOptionsDialog().ShowDialog(Me))
-            AddTool(ts, "Additional data", Nothing, AddressOf EditAdditionalData)
-            AddTool(ts, "Help", Properties.Resources.Mobile_Help_16, Sub() Start.ShowHelp("IA"))
+            AddTool(ts, Resources.Texts.IAMain_ChildTitleNew, Properties.Resources.Mobile_Toolbar_AddNew, AddressOf NewChild)
+            AddTool(ts, Resources.Texts._Label_Delete, Properties.Resources.Mobile_Toolbar_Delete, AddressOf DeleteChild)
+            AddTool(ts, Resources.Texts._Label_Save, Properties.Resources.Mobile_Toolbar_Save, AddressOf SaveClick)
+            AddTool(ts, Resources.Texts._Label_Cancel, Properties.Resources.Mobile_Toolbar_Cancel, AddressOf CancelChanges)
+            AddTool(ts, Resources.Texts._Label_Options, Properties.Resources.Mobile_Toolbar_Options, Sub() Call New IAOptionsDialog().ShowDialog(Me))
+            AddTool(ts, Resources.Texts._Label_AdditionalData, Nothing, AddressOf EditAdditionalData)
+            AddTool(ts, Resources.Texts._Label_Help, Properties.Resources.Mobile_Help_16, Sub() Start.ShowHelp("IA"))
             Me.Controls.Add(ts)
 
-            AddField("ID", txtID, 10)
+            AddField(Resources.Texts._Label_ID, txtID, 10)
             AddField(Resources.Texts._Reports_FirstName, txtFirstName, 40)
             AddField(Resources.Texts._Reports_LastName, txtLastName, 70)
             rbMale.Text = Resources.Texts._Value_GenderMale
@@ -73,25 +73,25 @@ Namespace Forms
             Dim refData As Integer = Program.AppSettings.AddressRefData
             Dim lists As Integer = If(refData = Config.AddressReference.UseLists, Program.AppSettings.AddressLists, 0)
             Dim salb As Boolean = refData = Config.AddressReference.UseSALB
-            AddAddressField("StreetInfo", "Street", Nothing)
-            AddAddressField("Place", "Place", Nothing)
-            AddAddressField("ZIP", "ZIP", Nothing)
-            AddAddressField("District", "District", If((lists And 8) = 8, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.District, True), Nothing))
-            AddAddressField("Province", "Province", If((lists And 4) = 4, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.Province, True), Nothing))
-            AddAddressField("StateName", "State", If((lists And 2) = 2, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.State, True), Nothing))
+            AddAddressField("StreetInfo", Resources.Texts.IAMain_Street, Nothing)
+            AddAddressField("Place", Resources.Texts.IAMain_Place, Nothing)
+            AddAddressField("ZIP", Resources.Texts.IAMain_ZIP, Nothing)
+            AddAddressField("District", Resources.Texts.IAMain_District, If((lists And 8) = 8, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.District, True), Nothing))
+            AddAddressField("Province", Resources.Texts.IAMain_Province, If((lists And 4) = 4, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.Province, True), Nothing))
+            AddAddressField("StateName", Resources.Texts.IAMain_State, If((lists And 2) = 2, Reference.GeographicalData.GetAll(Reference.GeographicalData.DataType.State, True), Nothing))
             AddAddressField("Country", Resources.Texts._Reports_Country, If(salb OrElse (lists And 1) = 1, _countries.Select(Function(c) c.Name).ToList(), Nothing))
             If salb Then
-                AddAddressField("SALBLevel1", "SALB level 1", New List(Of String))
-                AddAddressField("SALBLevel2", "SALB level 2", New List(Of String))
+                AddAddressField("SALBLevel1", Resources.Texts.IAMain_SALBLevel1, New List(Of String))
+                AddAddressField("SALBLevel2", Resources.Texts.IAMain_SALBLevel2, New List(Of String))
             End If
-            AddAddressField("PhoneNumber", "Phone", Nothing)
-            AddAddressField("Email", "Email", Nothing)
+            AddAddressField("PhoneNumber", Resources.Texts.IAMain_Phone, Nothing)
+            AddAddressField("Email", Resources.Texts.IAMain_Email, Nothing)
 
             lblNbVisits.SetBounds(10, 335, 100, 20)
             pnlChild.Controls.Add(lblNbVisits)
-            AddButton("New visit", 120, AddressOf NewVisit)
-            AddButton("Open", 220, AddressOf OpenVisit)
-            AddButton("Delete", 320, AddressOf DeleteVisits)
+            AddButton(Resources.Texts.IAVisitDialog_TitleNew, 120, AddressOf NewVisit)
+            AddButton(Resources.Texts._Label_Open, 220, AddressOf OpenVisit)
+            AddButton(Resources.Texts._Label_Delete, 320, AddressOf DeleteVisits)
             lvVisits.SetBounds(10, 360, 690, 230)
             lvVisits.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
             lvVisits.View = View.Details

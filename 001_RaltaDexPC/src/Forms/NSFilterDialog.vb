@@ -30,11 +30,11 @@ Namespace Forms
             txtFrom.SetBounds(140, 44, 88, 20)
             txtTo.SetBounds(240, 44, 88, 20)
             Dim btnOK As New Button()
-            btnOK.Text = "OK"
+            btnOK.Text = Resources.Texts._Label_OK
             btnOK.DialogResult = DialogResult.OK
             btnOK.SetBounds(172, 82, 75, 23)
             Dim btnCancel As New Button()
-            btnCancel.Text = "Cancel"
+            btnCancel.Text = Resources.Texts._Label_Cancel
             btnCancel.DialogResult = DialogResult.Cancel
             btnCancel.SetBounds(253, 82, 75, 23)
             Me.Controls.AddRange(New Control() {cbColumn, txtFrom, txtTo, btnOK, btnCancel})

@@ -14,7 +14,7 @@ Namespace Forms
         Private ReadOnly _combos As New List(Of ComboBox)
 
         Public Sub New(ByVal columns As List(Of String))
-            Me.Text = "Import: file columns"
+            Me.Text = Resources.Texts.NSImportDialog_Title
             Me.FormBorderStyle = FormBorderStyle.FixedDialog
             Me.MaximizeBox = False
             Me.MinimizeBox = False
@@ -48,10 +48,10 @@ Namespace Forms
             buttons.FlowDirection = FlowDirection.RightToLeft
             buttons.Height = 36
             Dim btnCancel As New Button()
-            btnCancel.Text = "Cancel"
+            btnCancel.Text = Resources.Texts._Label_Cancel
             btnCancel.DialogResult = DialogResult.Cancel
             Dim btnOK As New Button()
-            btnOK.Text = "OK"
+            btnOK.Text = Resources.Texts._Label_OK
             btnOK.DialogResult = DialogResult.OK
             buttons.Controls.Add(btnCancel)
             buttons.Controls.Add(btnOK)

@@ -20,12 +20,12 @@ Namespace Forms
             title.Dock = DockStyle.Top
             title.Height = 80
             Me.Controls.Add(title)
-            AddButton("Anthropometric calculator", Properties.Resources.Mobile_AC, Sub() Call New ACMain().Show())
-            AddButton("Nutritional survey", Properties.Resources.Mobile_NS, Sub() Call New NSMain().Show())
-            AddButton("Individual assessment", Properties.Resources.Mobile_IA, Sub() Call New IAMain().Show())
-            AddButton("Settings", Properties.Resources.Mobile_Toolbar_Options, Sub() Call New SettingsDialog().ShowDialog(Me))
-            AddButton("About", Nothing, Sub() Call New AboutDialog().ShowDialog(Me))
-            AddButton("Help", Properties.Resources.Mobile_Help_16, Sub() ShowHelp("Start"))
+            AddButton(Resources.Texts._Label_AC, Properties.Resources.Mobile_AC, Sub() Call New ACMain().Show())
+            AddButton(Resources.Texts._Label_NS, Properties.Resources.Mobile_NS, Sub() Call New NSMain().Show())
+            AddButton(Resources.Texts._Label_IA, Properties.Resources.Mobile_IA, Sub() Call New IAMain().Show())
+            AddButton(Resources.Texts._Label_Settings, Properties.Resources.Mobile_Toolbar_Options, Sub() Call New SettingsDialog().ShowDialog(Me))
+            AddButton(Resources.Texts._Label_About, Nothing, Sub() Call New AboutDialog().ShowDialog(Me))
+            AddButton(Resources.Texts._Label_Help, Properties.Resources.Mobile_Help_16, Sub() ShowHelp("Start"))
         End Sub
 
         ''' <summary>

@@ -1015,5 +1015,167 @@ Namespace Resources
                 Return ResourceManager.GetString("Settings_MsgErrorLoadSALBData", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property _Label_About() As String
+            Get
+                Return ResourceManager.GetString("_Label_About", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_AC() As String
+            Get
+                Return ResourceManager.GetString("_Label_AC", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Add() As String
+            Get
+                Return ResourceManager.GetString("_Label_Add", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_AdditionalData() As String
+            Get
+                Return ResourceManager.GetString("_Label_AdditionalData", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Cancel() As String
+            Get
+                Return ResourceManager.GetString("_Label_Cancel", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Delete() As String
+            Get
+                Return ResourceManager.GetString("_Label_Delete", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Help() As String
+            Get
+                Return ResourceManager.GetString("_Label_Help", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_IA() As String
+            Get
+                Return ResourceManager.GetString("_Label_IA", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_ID() As String
+            Get
+                Return ResourceManager.GetString("_Label_ID", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_NS() As String
+            Get
+                Return ResourceManager.GetString("_Label_NS", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_OK() As String
+            Get
+                Return ResourceManager.GetString("_Label_OK", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Open() As String
+            Get
+                Return ResourceManager.GetString("_Label_Open", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Options() As String
+            Get
+                Return ResourceManager.GetString("_Label_Options", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Remove() As String
+            Get
+                Return ResourceManager.GetString("_Label_Remove", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Save() As String
+            Get
+                Return ResourceManager.GetString("_Label_Save", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _Label_Settings() As String
+            Get
+                Return ResourceManager.GetString("_Label_Settings", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_District() As String
+            Get
+                Return ResourceManager.GetString("IAMain_District", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_Email() As String
+            Get
+                Return ResourceManager.GetString("IAMain_Email", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_Phone() As String
+            Get
+                Return ResourceManager.GetString("IAMain_Phone", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_Place() As String
+            Get
+                Return ResourceManager.GetString("IAMain_Place", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_Province() As String
+            Get
+                Return ResourceManager.GetString("IAMain_Province", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_SALBLevel1() As String
+            Get
+                Return ResourceManager.GetString("IAMain_SALBLevel1", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_SALBLevel2() As String
+            Get
+                Return ResourceManager.GetString("IAMain_SALBLevel2", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_State() As String
+            Get
+                Return ResourceManager.GetString("IAMain_State", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_Street() As String
+            Get
+                Return ResourceManager.GetString("IAMain_Street", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property IAMain_ZIP() As String
+            Get
+                Return ResourceManager.GetString("IAMain_ZIP", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property NSImportDialog_Title() As String
+            Get
+                Return ResourceManager.GetString("NSImportDialog_Title", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace
