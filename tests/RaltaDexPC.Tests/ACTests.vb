@@ -52,6 +52,20 @@ Public Class ACTests
     End Sub
 
     <Fact>
+    Public Sub FrenchTextsAndFormLabelsComeFromTheSatelliteResources()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("fr")
+        Try
+            Assert.Equal("Poids (kg)", PC.Resources.Texts._Label_WeightKg)
+            Using f As New ACMain()
+                Assert.Equal("Date de la visite", Field(f, "lblVisit").Text)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentUICulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GraphDialogDrawsCurvesAndTheChildsPoint()
         Dim ar As AnthropometricResult = AnthroComputation.GetAnthroResult(#3/10/2021#, #3/10/2022#, Gender.Male, 9.6D, 76D, True, False)
         Using g As New GraphDialog(New AnthropometricResult() {ar}, 0, Indicator.WeightForAge)
