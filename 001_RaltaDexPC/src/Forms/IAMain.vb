@@ -219,8 +219,15 @@ Namespace Forms
         Private Sub AddressFieldChanged(ByVal sender As Object, ByVal e As EventArgs)
             If _suspendEvents Then Exit Sub
             Dim name As String = _addressFields.First(Function(f) f.Value Is sender).Key
-            CallByName(_currentChild.Address, name, CallType.Let, Utils.TextToNullableString(CType(sender, Control).Text.Trim()))
+            WriteAddressField(name)
             If name = "Country" OrElse name = "SALBLevel1" Then RefillSALB()
+        End Sub
+
+        ''' <summary>
+        ''' The field's text into the Address property it shows.
+        ''' </summary>
+        Private Sub WriteAddressField(ByVal name As String)
+            CallByName(_currentChild.Address, name, CallType.Let, Utils.TextToNullableString(_addressFields(name).Text.Trim()))
         End Sub
 
         ''' <summary>
@@ -263,7 +270,7 @@ Namespace Forms
             combo.Items.AddRange(items.ToArray())
             SetFieldText(combo, text)
             _suspendEvents = suspended
-            If Not suspended Then CallByName(_currentChild.Address, name, CallType.Let, Utils.TextToNullableString(combo.Text))
+            If Not suspended Then WriteAddressField(name)
         End Sub
 
         Private Sub lstChildren_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
