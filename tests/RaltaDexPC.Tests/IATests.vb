@@ -158,27 +158,36 @@ Public Class IATests
     <Fact>
     Public Sub IAMainStoresAChildAndItsVisitAndACancelledEditKeepsTheStoredWeight()
         Using main As IAMain = OpenMainWithNewChild()
-            WhenShown(Function(f) TypeOf f Is IAVisitDialog, Sub(f)
-                                                                 Find(Of DateTimePicker)(f, "dtpDateOfVisit").Value = New Date(2023, 1, 10)
-                                                                 Find(Of Controls.NumericUpDownX)(f, "nudWeight").Value = 10.8D
-                                                                 Click(f, "btnSave")
-                                                             End Sub)
-            Run(main, "NewVisit")
-            Run(main, "SaveClick")
-            Field(Of ListView)(main, "lvVisits").Items(0).Selected = True
+            Dim newVisit = Sub(d As Date, weight As Decimal)
+                               WhenShown(Function(f) TypeOf f Is IAVisitDialog, Sub(f)
+                                                                                    Find(Of DateTimePicker)(f, "dtpDateOfVisit").Value = d
+                                                                                    Find(Of Controls.NumericUpDownX)(f, "nudWeight").Value = weight
+                                                                                    Click(f, "btnSave")
+                                                                                End Sub)
+                               Run(main, "NewVisit")
+                           End Sub
             ' The chart button writes the weight into the visit before it draws.
-            WhenShown(Function(f) TypeOf f Is IAVisitDialog, Sub(f)
-                                                                 Find(Of Controls.NumericUpDownX)(f, "nudWeight").Value = 12D
-                                                                 WhenShown(Function(g) TypeOf g Is GraphDialog, Sub(g) g.Close())
-                                                                 Find(Of ToolStrip)(f, "toolStrip1").Items("tsbMMGraph").PerformClick()
-                                                                 Click(f, "btnCancel")
-                                                             End Sub)
-            Run(main, "OpenVisit")
+            Dim editChartCancelAndSave = Sub(index As Integer)
+                                             Field(Of ListView)(main, "lvVisits").Items(index).Selected = True
+                                             WhenShown(Function(f) TypeOf f Is IAVisitDialog, Sub(f)
+                                                                                                  Find(Of Controls.NumericUpDownX)(f, "nudWeight").Value = 12D
+                                                                                                  WhenShown(Function(g) TypeOf g Is GraphDialog, Sub(g) g.Close())
+                                                                                                  Find(Of ToolStrip)(f, "toolStrip1").Items("tsbMMGraph").PerformClick()
+                                                                                                  Click(f, "btnCancel")
+                                                                                              End Sub)
+                                             Run(main, "OpenVisit")
+                                             Run(main, "SaveClick")
+                                         End Sub
+            newVisit(New Date(2023, 1, 10), 10.8D)
             Run(main, "SaveClick")
+            editChartCancelAndSave(0)
+            ' A visit not stored yet has no stored values to read back.
+            newVisit(New Date(2023, 2, 10), 11D)
+            editChartCancelAndSave(1)
         End Using
         If _failure IsNot Nothing Then Throw New Exception("Failed inside the dialog", _failure)
-        Dim v As Visit = Child.GetAllChildren().Single().Visits.Single()
-        Assert.Equal(New Object() {New Date(2023, 1, 10), 10.8D}, New Object() {v.Date, v.Weight})
+        Dim weights = Child.GetAllChildren().Single().Visits.Select(Function(v) New Object() {v.Date, v.Weight})
+        Assert.Equal({New Object() {New Date(2023, 1, 10), 10.8D}, New Object() {New Date(2023, 2, 10), 11D}}, weights)
     End Sub
 
     <Fact>

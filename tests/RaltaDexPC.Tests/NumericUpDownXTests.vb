@@ -57,12 +57,22 @@ Public Class NumericUpDownXTests
             form.Show()
             Dim changes As Integer = 0
             AddHandler nud.ValueChanged, Sub() changes += 1
-            nud.Focus()
-            nud.Controls.OfType(Of TextBox)().Single().Text = String.Empty
-            other.Focus()
-            Application.DoEvents()
+            Dim typeAndLeave = Sub(text As String)
+                                   nud.Focus()
+                                   nud.Controls.OfType(Of TextBox)().Single().Text = text
+                                   other.Focus()
+                                   Application.DoEvents()
+                               End Sub
+            typeAndLeave(String.Empty)
             Assert.Null(nud.Value)
             Assert.Equal(1, changes)
+            ' A typed number is written again with its own text when the field is left: the next single change still counts.
+            typeAndLeave("18.4")
+            typeAndLeave("9")
+            Assert.Equal(9D, nud.Value)
+            typeAndLeave("18.4")
+            typeAndLeave(String.Empty)
+            Assert.Null(nud.Value)
         End Using
     End Sub
 

@@ -45,10 +45,14 @@ Namespace Controls
                 Me.UserEdit = False
                 Me.ValidateEditText()
             ElseIf _isNull Then
+                Me.ChangingText = True
                 Me.Text = String.Empty
             Else
                 MyBase.UpdateEditText()
             End If
+            ' No TextChanged clears the flag when the text written is the one already shown: the
+            ' user's next single change would not count as an edit.
+            Me.ChangingText = False
         End Sub
 
         ''' <summary>

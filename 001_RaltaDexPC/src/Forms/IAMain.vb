@@ -386,12 +386,21 @@ Namespace Forms
         Private Sub OpenVisit(ByVal sender As Object, ByVal e As EventArgs)
             If lvVisits.SelectedItems.Count = 0 Then Exit Sub
             Dim v As Visit = CType(lvVisits.SelectedItems(0).Tag, Visit)
+            ' A visit not stored yet has nothing to read back: what the dialog may write is kept here.
+            Dim kept As Object() = {v.Date, v.Weight, v.Height, v.IsRecumbent, v.HasOedema, v.Notes}
+            Dim keptData As Object() = v.AdditionalData.Variables.Select(Function(x) x.Value).ToArray()
             Using dialog As New IAVisitDialog(_currentChild, v)
                 If dialog.ShowDialog(Me) = DialogResult.OK Then
                     VisitsChanged()
                 ElseIf v.State <> BaseBusinessObject.DataState.Created Then
                     v.DiscardDataChanges()
                     ShowVisits()
+                Else
+                    v.Date = kept(0) : v.Weight = kept(1) : v.Height = kept(2)
+                    v.IsRecumbent = kept(3) : v.HasOedema = kept(4) : v.Notes = kept(5)
+                    For i As Integer = 0 To keptData.Length - 1
+                        v.AdditionalData.Variables(i).Value = keptData(i)
+                    Next
                 End If
             End Using
         End Sub
