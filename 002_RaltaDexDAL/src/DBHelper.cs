@@ -146,24 +146,13 @@ namespace RaltaDex.DAL
         {
             if (parameters != null && parameters.Length > 0)
             {
-                int i = parameters.GetUpperBound(0);
-                ArrayList usedParam = new ArrayList(parameters.Length);
-                do
+                foreach (XParam param in parameters)
                 {
-                    if (com.CommandText.IndexOf(parameters[i].Name) != com.CommandText.LastIndexOf(parameters[i].Name)
-                        || usedParam.Contains(i))
-                    {
-                        if (i == parameters.GetLowerBound(0)) { i = parameters.GetUpperBound(0); }
-                        else { i--; }
-                    }
-                    else
-                    {
-                        com.CommandText = com.CommandText.Replace(parameters[i].Name, parameters[i].ValueToDBString());
-                        usedParam.Add(i);
-                        if (i == parameters.GetLowerBound(0)) { i = parameters.GetUpperBound(0); }
-                        else { i--; }
-                    }
-                } while (usedParam.Count < parameters.Length);
+                    IDbDataParameter para = com.CreateParameter();
+                    para.ParameterName = param.Name;
+                    para.Value = param.ValueToDB();
+                    com.Parameters.Add(para);
+                }
             }
         }
 

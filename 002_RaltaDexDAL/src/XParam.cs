@@ -21,6 +21,10 @@ namespace RaltaDex.DAL
             get { return _isNullable; }
         }
 
-        public abstract string ValueToDBString();
+        /// <summary>
+        /// The value that the command's parameter of this name carries: DBNull for a null, the
+        /// 'yyyyMMdd HH:mm:ss' text for a date.
+        /// </summary>
+        public abstract object ValueToDB();
     }
 }

@@ -10,14 +10,10 @@ namespace RaltaDex.DAL
         }
         public XParamBool(string name, bool? value) : this(name, value, false) { }
 
-        public override string ValueToDBString()
+        public override object ValueToDB()
         {
-            if (_isNullable && _value == null) return ("NULL");
-            else
-            {
-                if (_value.Value == false) return ("0");
-                else return ("1");
-            }
+            if (_isNullable && _value == null) return System.DBNull.Value;
+            else return _value.Value;
         }
 
     }

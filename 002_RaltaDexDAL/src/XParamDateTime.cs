@@ -13,10 +13,10 @@ namespace RaltaDex.DAL
         }
         public XParamDateTime(string name, DateTime? value) : this(name, value, false) { }
 
-        public override string ValueToDBString()
+        public override object ValueToDB()
         {
-            if (_isNullable && _value == null) return ("NULL");
-            else return ("'" + _value.Value.ToString("yyyyMMdd HH:mm:ss", DBHelper.DBDATETIMEFORMAT) + "'");
+            if (_isNullable && _value == null) return DBNull.Value;
+            else return _value.Value.ToString("yyyyMMdd HH:mm:ss", DBHelper.DBDATETIMEFORMAT);
         }
 
     }

@@ -10,10 +10,10 @@ namespace RaltaDex.DAL
         }
         public XParamInt(string name, int? value) : this(name, value, false) { }
 
-        public override string ValueToDBString()
+        public override object ValueToDB()
         {
-            if (_isNullable && _value == null) return ("NULL");
-            else return (_value.Value.ToString(DBHelper.DBNUMBERFORMAT));
+            if (_isNullable && _value == null) return System.DBNull.Value;
+            else return _value.Value;
         }
 
     }

@@ -2,8 +2,8 @@
 // machine. It offers only the types and members that RaltaDex's DBHelper calls and hands the work
 // to SQLite through Mono.Data.Sqlite. It gives the DAL what SQL Server CE gave it: count(...) read
 // through ExecuteScalar as Int32, "select @@identity" as a decimal (the row id of the last insert
-// on the connection), the 'yyyyMMdd HH:mm:ss' literals written by XParamDateTime read back as
-// DateTime, and bit columns as Boolean.
+// on the connection), the 'yyyyMMdd HH:mm:ss' texts written by XParamDateTime read back as
+// DateTime, bit columns as Boolean, and named parameters.
 // SQLite here has no encryption: the Password, Max Database Size and Persist Security Info
 // keywords of the connection string are accepted and ignored.
 using System;
@@ -139,6 +139,8 @@ namespace System.Data.SqlServerCe
         private static readonly Regex DateLiteral = new Regex(@"^\d{8} \d{2}:\d{2}:\d{2}$");
         private SqlCeConnection _connection;
         private SqlCeTransaction _transaction;
+        // Holds the parameters given before a run; each SQLite command that runs gets them.
+        private readonly SqliteCommand _parameters = new SqliteCommand();
 
         internal SqlCeCommand(SqlCeConnection connection)
         {
@@ -149,7 +151,7 @@ namespace System.Data.SqlServerCe
         public int CommandTimeout { get; set; }
         public CommandType CommandType { get; set; }
         public UpdateRowSource UpdatedRowSource { get; set; }
-        public IDataParameterCollection Parameters { get { throw new NotSupportedException(); } }
+        public IDataParameterCollection Parameters { get { return _parameters.Parameters; } }
 
         public IDbConnection Connection
         {
@@ -173,6 +175,7 @@ namespace System.Data.SqlServerCe
             string text = Regex.Replace(CommandText ?? string.Empty, "@@identity", "last_insert_rowid()", RegexOptions.IgnoreCase);
             SqliteCommand com = new SqliteCommand(text, _connection.Inner);
             if (_transaction != null) com.Transaction = _transaction.Inner;
+            foreach (SqliteParameter p in _parameters.Parameters) com.Parameters.Add(p);
             return com;
         }
 
@@ -223,10 +226,10 @@ namespace System.Data.SqlServerCe
 
         public IDataReader ExecuteReader() { return ExecuteInnerReader(); }
         public IDataReader ExecuteReader(CommandBehavior behavior) { return ExecuteInnerReader(); }
-        public IDbDataParameter CreateParameter() { throw new NotSupportedException(); }
+        public IDbDataParameter CreateParameter() { return new SqliteParameter(); }
         public void Cancel() { }
         public void Prepare() { }
-        public void Dispose() { }
+        public void Dispose() { _parameters.Dispose(); }
     }
 
     public sealed class SqlCeDataAdapter : IDbDataAdapter

@@ -3,6 +3,7 @@ using RaltaDex.DAL.Core;
 using RaltaDex.DAL.Reference;
 using System;
 using System.Data;
+using System.Threading.Tasks;
 using Xunit;
 
 namespace RaltaDex.Tests
@@ -11,10 +12,10 @@ namespace RaltaDex.Tests
     {
         private static readonly DateTime Now = new DateTime(2023, 5, 17, 14, 30, 5);
 
-        private static int AddRecord(IDbTransaction trx, int surveyID, string firstName)
+        private static int AddRecord(IDbTransaction trx, int surveyID, string firstName, string notes = null)
         {
             return Records.Add(trx, surveyID, new DateTime(2023, 5, 2), 3, null, 7, null, 1.25m, firstName, null,
-                new DateTime(2021, 1, 31), true, 27.03m, false, 12.35m, 88.4m, true, null, null, "<d/>", "tester", Now);
+                new DateTime(2021, 1, 31), true, 27.03m, false, 12.35m, 88.4m, true, null, notes, "<d/>", "tester", Now);
         }
 
         [Fact]
@@ -44,6 +45,12 @@ namespace RaltaDex.Tests
             Assert.Null(DBHelper.GetNullableString(row["LastName"]));
             Assert.Null(DBHelper.GetNullableString(row["LastUpdatedBy"]));
             Assert.Equal(2, Records.GetList(surveyID).Rows.Count);
+
+            // A value holding another parameter's name is stored as typed; the wait keeps a store
+            // that never ends from holding up the run.
+            Task<int> add = Task.Run(() => Commit(trx => AddRecord(trx, surveyID, "Cy", "Weighed twice, see @Date")));
+            Assert.True(add.Wait(TimeSpan.FromSeconds(30)));
+            Assert.Equal("Weighed twice, see @Date", Records.Get(add.Result).Rows[0]["Notes"]);
         }
 
         [Fact]
@@ -53,12 +60,14 @@ namespace RaltaDex.Tests
             Commit(trx => Users.Add(trx, "ana", "pw", 1, null, "tester", Now));
             Assert.True(Users.DoesUserNameExist("ana"));
 
-            // The second call finds the ISO code through its count and updates the name.
-            Commit(trx => Countries.AddOrUpdate(trx, "PER", "Peru"));
-            Commit(trx => Countries.AddOrUpdate(trx, "PER", "Perú"));
+            // The third call finds the ISO code through its count, updates the name and gives the
+            // country's own ID.
+            int peru = Commit(trx => Countries.AddOrUpdate(trx, "PER", "Peru"));
+            Commit(trx => Countries.AddOrUpdate(trx, "ARG", "Argentina"));
+            Assert.Equal(peru, Commit(trx => Countries.AddOrUpdate(trx, "PER", "Perú")));
             DataTable countries = Countries.GetList();
-            Assert.Equal(1, countries.Rows.Count);
-            Assert.Equal("Perú", countries.Rows[0]["Name"]);
+            Assert.Equal(2, countries.Rows.Count);
+            Assert.Equal("Perú", countries.Rows[1]["Name"]);
         }
 
         [Fact]

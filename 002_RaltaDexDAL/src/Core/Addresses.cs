@@ -13,7 +13,8 @@ where AddressID = @AddressID";
 from Addresses
 where StreetInfo like @Search or Place like @Search or ZIP like @Search
       or District like @Search or Province like @Search or State like @Search or Country like @Search
-      or PhoneNumber like @Search or Email like @Search";
+      or PhoneNumber like @Search or Email like @Search
+      or (@Search = '%%' and StreetInfo is null and Place is null and District is null and province is null and State is null and country is null and PhoneNumber is null and Email is null)";
 
         private const string _SEARCH = @"select AddressID, StreetInfo, Place, ZIP, District, Province, State, Country, SALBLevel1, SALBLevel2, PhoneNumber, Email, CreatedBy, LastUpdatedBy, LastUpdatedAt
 from Addresses

@@ -12,7 +12,7 @@ where FatherID = @FatherID";
 
         private const string _COUNTSEARCHRESULTS = @"select count(FatherID)
 from Fathers
-where FirstName like @Search or LastName like @Search or Notes like @Search";
+where FirstName like @Search or LastName like @Search or Notes like @Search or (FirstName is null and LastName is null and @Search = '%%')";
 
         private const string _SEARCH = @"select FatherID, FirstName, LastName, Height, Weight, DateOfBirth, DateOfBirthIsApprox, Notes, CreatedBy, LastUpdatedBy, LastUpdatedAt
 from Fathers

@@ -14,6 +14,7 @@ order by Name asc";
         private const string _ADD_CHECK = @"select count(*) from Countries where ISO3Code = @ISO3Code";
 
         private const string _UPDATE = @"update Countries set Name = @Name where ISO3Code = @ISO3Code";
+        private const string _GETID = @"select CountryID from Countries where ISO3Code = @ISO3Code";
         private const string _DELETEALL = @"delete from Countries
 where CountryID not in (select CountryID from SALBLevel1)";
 
@@ -53,6 +54,7 @@ where CountryID not in (select CountryID from SALBLevel1)";
             else
             {
                 DBHelper.ExecuteNonQuery(trx, _UPDATE, paras);
+                return (int)DBHelper.ExecuteScalar(trx, _GETID, new XParam[] { paras[0] });
             }
 
             return DBHelper.GetDBIdentity(trx);
