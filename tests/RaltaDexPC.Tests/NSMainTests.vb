@@ -227,6 +227,24 @@ Public Class NSMainTests
     End Sub
 
     <Fact>
+    Public Sub AVisitDatePickedInTheCalendarFillsTheEmptyField()
+        Using d As New NSRecordDialog(New Survey(Nothing))
+            d.Show()
+            Dim visit As NullableDateTimePicker = Field(Of NullableDateTimePicker)(d, "dtpDateOfVisit")
+            Assert.Null(visit.Value)
+            ' The calendar's MCN_SELECT notification, laid out as Windows sends it: the sender's
+            ' window and ID, both pointer-sized, then the code.
+            Dim header As IntPtr = Runtime.InteropServices.Marshal.AllocHGlobal(3 * IntPtr.Size)
+            Runtime.InteropServices.Marshal.WriteIntPtr(header, 0, IntPtr.Zero)
+            Runtime.InteropServices.Marshal.WriteIntPtr(header, IntPtr.Size, IntPtr.Zero)
+            Runtime.InteropServices.Marshal.WriteInt32(header, 2 * IntPtr.Size, -746)
+            Run(visit, "WndProc", Message.Create(visit.Handle, &H4E, IntPtr.Zero, header))
+            Runtime.InteropServices.Marshal.FreeHGlobal(header)
+            Assert.NotNull(visit.Value)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OptionsArePersistedWithTheSurveyAndNumberRecords()
         NewSurvey("Options")
         Answer(Of NSOptionsDialog)(
@@ -247,6 +265,18 @@ Public Class NSMainTests
         Assert.True(stored.UseAutoIDRecord)
         Assert.Equal(-5D, stored.StdMinZScoreBounds(1))
         Assert.Equal({0, 6, 12, 18, 36, 48, 61, 120, 180, 228}, stored.AgeGroups)
+
+        ' Reset gives back the default groups only: a group added after them is emptied.
+        Answer(Of NSOptionsDialog)(
+            Sub(d)
+                Field(Of NumericUpDownX)(d, "nudAgeGroup9").Value = 200.1D
+                Field(Of NumericUpDownX)(d, "nudAgeGroup9L").Value = 228.1D
+                Run(d, "btnReset_Click")
+                Run(d, "btnOk_Click")
+            End Sub)
+        Run(_main, "tsbSurveyOptions_Click")
+        AssertAnswered()
+        Assert.Equal({0, 6, 12, 24, 36, 48, 61, 120, 180, 228}, Field(Of Survey)(_main, "_currentSurvey").Options.AgeGroups)
     End Sub
 
     <Fact>

@@ -6,14 +6,15 @@ Imports RaltaDex.PC.Forms
 ''' <summary>
 ''' The two reports as NSMain's own CreateExcelReport writes them, for six children of 36 months: cluster 1
 ''' two boys of 96 cm (height-for-age z about 0) and a girl of 86 cm (-2.4), cluster 2 girls of 96, 86 and
-''' 82 cm (0.2, -2.4, -3.4).
+''' 82 cm (0.2, -2.4, -3.4); more clusters add a boy of 96 cm each.
 ''' </summary>
 Public Class NSReportTests
     Inherits DatabaseTest
 
-    Private Shared Function Report(ByVal aType As NSAnalysisType, ByVal improvedClusterAnalysis As Boolean) As String()
+    Private Shared Function Report(ByVal aType As NSAnalysisType, ByVal improvedClusterAnalysis As Boolean, Optional ByVal clusters As Integer = 2) As String()
         Dim s As New Survey(Nothing)
-        For Each c In {(1, Gender.Male, 96D), (1, Gender.Male, 96D), (1, Gender.Female, 86D), (2, Gender.Female, 96D), (2, Gender.Female, 86D), (2, Gender.Female, 82D)}
+        For Each c In {(1, Gender.Male, 96D), (1, Gender.Male, 96D), (1, Gender.Female, 86D), (2, Gender.Female, 96D), (2, Gender.Female, 86D), (2, Gender.Female, 82D)}.
+                Concat(Enumerable.Range(3, clusters - 2).Select(Function(i) (i, Gender.Male, 96D)))
             s.Records.Add(New Record(s) With {.Cluster = c.Item1, .Sex = c.Item2, .Height = c.Item3, .Weight = 14D, .Age = 36D})
         Next
         Dim file As String = IO.Path.GetTempFileName()
@@ -47,6 +48,9 @@ Public Class NSReportTests
         ' Weight-for-age rows of groups starting past 108 months are left blank.
         Assert.Equal("10" & vbTab & "(120-179)" & vbTab, Find(lines, "Section 1: both sexes", "Weight-for-age** (%)", "10" & vbTab))
         Assert.Contains("Section 4: both sexes, by cluster", lines)
+        ' More clusters than the ten age-group limits: each cluster still gets its row.
+        lines = Report(NSAnalysisType.Standard, False, 12)
+        Assert.StartsWith("12" & vbTab & vbTab & "1" & vbTab, Find(lines, "Section 4: both sexes, by cluster", "Length/height-for-age (%)", "12" & vbTab))
 
         lines = Report(NSAnalysisType.Standard, True)
         ' Clusters 1 and 2 hold 1 and 2 of the 3 below -2 SD: SE² = 2 x (0.5² + 0.5²) / 6², 50 % +/- 32.7.

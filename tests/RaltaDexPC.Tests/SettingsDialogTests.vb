@@ -107,6 +107,18 @@ Public Class SettingsDialogTests
         Assert.Equal(DialogResult.OK, _dialog.DialogResult)
     End Sub
 
+    <Fact>
+    Public Sub AStoredLanguageNotOfferedIsShownAndSavedAsEnglish()
+        Program.AppSettings.Language = "de"
+        Using d As New SettingsDialog()
+            d.Show()
+            Assert.Equal("en", CType(d.Controls.Find("cmbLanguage", True).Single(), ComboBox).SelectedValue)
+            _answered = Nothing
+            CType(d.Controls.Find("btnSave", True).Single(), Button).PerformClick()
+        End Using
+        Assert.Equal("en", Config.Load().Language)
+    End Sub
+
     <Theory>
     <InlineData("cmbLanguage", True)>
     <InlineData("cbEnableRefDataCaching", True)>

@@ -24,7 +24,7 @@ Namespace Controls
         ' the NMHDR struct is used in WndProc() below to detect MCN_SELECT and DTN_CLOSEUP (close of month calendar) messages
         Private Structure NMHDR
             Public hwndFrom As System.IntPtr
-            Public idFrom As Int32
+            Public idFrom As IntPtr
             Public code As Int32
         End Structure
 

@@ -66,11 +66,12 @@ Public Partial Class ACMain
 #Region "DateOf* changed"
     Private Sub dtpDateOfVisit_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' The birth date must never be after the visit. The flag stops the birth-date handler from
-        ' running, so the age and indicators are refreshed here instead.
+        ' running, so the cache, age and indicators are refreshed here instead.
         If dtpDateOfBirth.Value > dtpDateOfVisit.Value Then
             _dobBlockEvents = True
             dtpDateOfBirth.Value = dtpDateOfVisit.Value
             _dobBlockEvents = False
+            _dobPrevDate = dtpDateOfBirth.Value
         End If
         RefreshAge()
         UpdateIndicators()
@@ -111,11 +112,11 @@ Public Partial Class ACMain
 
             'use random day-of-month if only the year changed
             _dobBlockEvents = True
-            ' Random.Next excludes its upper bound, so the day is 1 to DaysInMonth - 1. For
-            ' example, February 2023 gives 1 to 27.
+            ' Random.Next excludes its upper bound, so the day is 1 to DaysInMonth. For example,
+            ' February 2023 gives 1 to 28.
             dtpDateOfBirth.Value = New DateTime(dtpDateOfBirth.Value.Year, dtpDateOfBirth.Value.Month,
                                                 _random.Next(1, DateTime.DaysInMonth(dtpDateOfBirth.Value.Year,
-                                                                                     dtpDateOfBirth.Value.Month)))
+                                                                                     dtpDateOfBirth.Value.Month) + 1))
             _dobBlockEvents = False
         End If
 
@@ -134,17 +135,19 @@ Public Partial Class ACMain
 
     Private Sub cbDateIsApprox_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' Unchecking leaves the date as it is. Checking also clamps and caches while the flag is
-        ' set, so no handler or recompute runs.
+        ' set, so no handler runs, then recomputes once for the new day.
         If cbDateIsApprox.Checked Then
             _dobBlockEvents = True
             dtpDateOfBirth.Value = New DateTime(dtpDateOfBirth.Value.Year, dtpDateOfBirth.Value.Month,
                                                 _random.Next(1, DateTime.DaysInMonth(dtpDateOfBirth.Value.Year,
-                                                                                     dtpDateOfBirth.Value.Month)))
+                                                                                     dtpDateOfBirth.Value.Month) + 1))
             If dtpDateOfBirth.Value > dtpDateOfVisit.Value Then
                 dtpDateOfBirth.Value = dtpDateOfVisit.Value
             End If
             _dobPrevDate = dtpDateOfBirth.Value
             _dobBlockEvents = False
+            RefreshAge()
+            UpdateIndicators()
         End If
     End Sub
 #End Region

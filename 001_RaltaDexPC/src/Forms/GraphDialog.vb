@@ -561,6 +561,7 @@ Partial Public Class GraphDialog
         End If
 
 
+        gSurface.TitleFont.Dispose()
         gSurface.TitleFont = New Font(_DEFAULTFONT, FontStyle.Regular)
         gSurface.TitleColor = Color.Gray
         gSurface.Title = Resources.Texts._Label_MELVADEXStdAndRef

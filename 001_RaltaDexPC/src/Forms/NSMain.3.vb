@@ -176,9 +176,9 @@ Namespace Forms
             End If
             i3 = 0
             ' In the cluster case i3 indexes AnthroAnalysis.ClusterNumbers in the same order as
-            ' the results.
+            ' the results, and no age group is read.
             For Each t As AnalysisResult In prevTotalsByAge
-                Dim ageMonthsStart As Integer = _currentSurvey.Options.AgeGroups(i3)
+                Dim ageMonthsStart As Integer = If(byCluster, 0, _currentSurvey.Options.AgeGroups(i3))
 
                 If Not byCluster Then
                     If t.PopCount = 0 OrElse (ind = Indicator.WeightForAge AndAlso (ageMonthsStart < (11 * 1 + 0) OrElse ageMonthsStart > (10 * 10 + 8))) Then

@@ -352,20 +352,21 @@ Namespace Forms
 							For Each column As DataColumn In Me._importedData.Columns
 								columns.Add(column.ColumnName)
 							Next
-							Dim mappingDialog As New NSImportDialog(columns)
-							' The wait notice is hidden while the modal mapping dialog is open and
-							' shown again only for the conversion.
-							notice.Hide()
-							If mappingDialog.ShowDialog(Me) = DialogResult.OK Then
-								notice.Show()
-								importedSurvey = Survey.CreateSurveyFromExternalData( _
-								  Me._importedData, mappingDialog.Mappings, _
-								  errorList, additionalFieldsLarger)
-							Else
-								' Cancelling the mapping leaves the current survey and right panel
-								' untouched. The Using block still disposes the notice.
-								Exit Sub
-							End If
+							Using mappingDialog As New NSImportDialog(columns)
+								' The wait notice is hidden while the modal mapping dialog is open and
+								' shown again only for the conversion.
+								notice.Hide()
+								If mappingDialog.ShowDialog(Me) = DialogResult.OK Then
+									notice.Show()
+									importedSurvey = Survey.CreateSurveyFromExternalData( _
+									  Me._importedData, mappingDialog.Mappings, _
+									  errorList, additionalFieldsLarger)
+								Else
+									' Cancelling the mapping leaves the current survey and right panel
+									' untouched. The Using block still disposes the notice.
+									Exit Sub
+								End If
+							End Using
 						Catch ex As ImportExport.ImportException
 							Utils.DisplayImportError(Me.openFileDialog.FileName, ex)
 							Exit Sub

@@ -243,7 +243,11 @@ Namespace Forms
             ' 0.1 off again. Every stored limit except the last becomes a group start; the last
             ' becomes the upper bound of the group before it. Example: {0, 6, 24, 60} gives starts
             ' 0.1, 6.1, 24.1 and an upper of 60.1 on that third group. At most 22 limits fit the
-            ' 21 groups.
+            ' 21 groups. Every group is emptied first, so none past the stored limits keeps an old
+            ' value.
+            For Each nud As NumericUpDownX In _ageControls
+                nud.Value = Nothing
+            Next
             Dim count As Integer = Math.Min(_options.AgeGroups.Length, _ageControls.Length \ 2 + 1)
             For i As Integer = 0 To count - 1
                 If i = count - 1 Then

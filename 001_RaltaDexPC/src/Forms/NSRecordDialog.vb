@@ -161,7 +161,7 @@ Partial Public Class NSRecordDialog
 				Me._suspendEvents = True
 				Me.dtpDateOfBirth.Value = New DateTime(Me.dtpDateOfBirth.Value.Year, _
 					Me.dtpDateOfBirth.Value.Month, _
-					Me._random.Next(1, DateTime.DaysInMonth(Me.dtpDateOfBirth.Value.Year, Me.dtpDateOfBirth.Value.Month)))
+					Me._random.Next(1, DateTime.DaysInMonth(Me.dtpDateOfBirth.Value.Year, Me.dtpDateOfBirth.Value.Month) + 1))
 				Me._suspendEvents = False
 			End If
 		End If
@@ -183,18 +183,20 @@ Partial Public Class NSRecordDialog
 
 		If Me.cbDateIsApprox.Checked Then
 			Me._suspendEvents = True
-			' Random.Next excludes its upper bound, so the day is drawn from 1 to one less than
-			' the month's length, e.g. 1 to 29 for a 30-day month.
+			' Random.Next excludes its upper bound, so the day is drawn from 1 to the month's
+			' length, e.g. 1 to 30 for a 30-day month.
 			Me.dtpDateOfBirth.Value = New DateTime(Me.dtpDateOfBirth.Value.Year, _
 				Me.dtpDateOfBirth.Value.Month, _
 				Me._random.Next(1, DateTime.DaysInMonth(Me.dtpDateOfBirth.Value.Year, _
-				Me.dtpDateOfBirth.Value.Month)))
+				Me.dtpDateOfBirth.Value.Month) + 1))
 			' The randomised day may land after the visit date, so it is pulled back to that date.
 			If Not dtpDateOfVisit.Value Is Nothing AndAlso Me.dtpDateOfBirth.Value > CDate(Me.dtpDateOfVisit.Value) Then
 				Me.dtpDateOfBirth.Value = CDate(Me.dtpDateOfVisit.Value)
 			End If
 			Me._dobPrevDate = Me.dtpDateOfBirth.Value
 			Me._suspendEvents = False
+			Me.RefreshAge()
+			Me.ComputeBMI()
 		End If
 	End Sub
 
@@ -222,6 +224,7 @@ Partial Public Class NSRecordDialog
 			Me._suspendEvents = True
 			Me.dtpDateOfBirth.Value = CDate(dtpDateOfVisit.Value)
 			Me._suspendEvents = False
+			Me._dobPrevDate = Me.dtpDateOfBirth.Value
 		End If
 
 		Me.RefreshAge()
@@ -247,8 +250,9 @@ Partial Public Class NSRecordDialog
         ' screen.
         SaveRecord()
 
-        Dim dialog As New GraphDialog(Me._currentSurvey, Me._currentRecord, Indicator.HeightForAge)
-        dialog.ShowDialog()
+        Using dialog As New GraphDialog(Me._currentSurvey, Me._currentRecord, Indicator.HeightForAge)
+            dialog.ShowDialog()
+        End Using
     End Sub
 	Private Sub RefreshAge()
 		Dim fullAge As Int32?

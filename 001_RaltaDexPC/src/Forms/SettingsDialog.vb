@@ -36,6 +36,7 @@ Namespace Forms
             Catch
                 cmbLanguage.SelectedIndex = 0
             End Try
+            If cmbLanguage.SelectedIndex < 0 Then cmbLanguage.SelectedIndex = 0
 
             cbUseEnter.Checked = Program.AppSettings.UseEnterForNextControl
             cbDisableUpDownDefault.Checked = Program.AppSettings.DisableDefaultUpDownBehaviour
