@@ -53,7 +53,7 @@ namespace RaltaDex.DAL
             return _currentConnection;
         }
 
-        private static void RepaireDatabase(string connectionString)
+        private static void RepairDatabase(string connectionString)
         {
             SqlCeEngine engine = new SqlCeEngine(connectionString);
             engine.Repair(connectionString, RepairOption.RecoverCorruptedRows);
@@ -91,29 +91,25 @@ namespace RaltaDex.DAL
 
         public static object ExecuteScalar(string commandText, XParam[] parameters)
         {
-            object o = new object();
             IDbConnection con = GetNewConnection();
             using (IDbCommand com = con.CreateCommand())
             {
                 com.CommandText = commandText;
                 AddParamToCommand(com, parameters);
-                o = com.ExecuteScalar();
+                return com.ExecuteScalar();
             }
-            return o;
         }
 
         public static object ExecuteScalar(IDbTransaction trx, string commandText, XParam[] parameters)
         {
-            object o = new object();
             IDbConnection con = trx.Connection;
             using (IDbCommand com = con.CreateCommand())
             {
                 com.Transaction = trx;
                 com.CommandText = commandText;
                 AddParamToCommand(com, parameters);
-                o = com.ExecuteScalar();
+                return com.ExecuteScalar();
             }
-            return o;
         }
 
         public static void ExecuteNonQuery(IDbTransaction trx, string commandText, XParam[] parameters)

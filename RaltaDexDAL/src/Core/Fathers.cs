@@ -40,11 +40,11 @@ where not exists (select Children.FatherID from Children where Children.FatherID
 
         #region Select
 
-        public static DataTable Get(int fatherId)
+        public static DataTable Get(int fatherID)
         {
             XParam[] paras = new XParam[]
             {
-                new XParamInt("@FatherID", fatherId),
+                new XParamInt("@FatherID", fatherID),
             };
             return DBHelper.ExecuteDataset(_GET, paras).Tables[0];
         }
@@ -66,7 +66,7 @@ where not exists (select Children.FatherID from Children where Children.FatherID
         #region Insert
 
         public static int Add(IDbTransaction trx, string firstName, string lastName,
-            decimal? height, decimal? weight, DateTime? dateOfBirth, bool dateOfBIrthIsApprox, string notes, string createdBy,
+            decimal? height, decimal? weight, DateTime? dateOfBirth, bool dateOfBirthIsApprox, string notes, string createdBy,
             DateTime lastUpdatedAt)
         {
             XParam[] paras = new XParam[]
@@ -76,7 +76,7 @@ where not exists (select Children.FatherID from Children where Children.FatherID
                 new XParamDecimal("@Height", height, true),
                 new XParamDecimal("@Weight", weight, true),
                 new XParamDateTime("@DateOfBirth", dateOfBirth, true),
-                new XParamBool("@DateOfBirthIsApprox", dateOfBIrthIsApprox),
+                new XParamBool("@DateOfBirthIsApprox", dateOfBirthIsApprox),
                 new XParamString("@Notes", notes, true),
                 new XParamString("@CreatedBy", createdBy),
                 new XParamDateTime("@LastUpdatedAt", lastUpdatedAt)

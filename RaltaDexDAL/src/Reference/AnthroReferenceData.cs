@@ -86,8 +86,8 @@ namespace RaltaDex.DAL.Reference
             }
             // Fraction of the way from the low month to the high month: 12.3 gives 0.3 and 12.7
             // gives 0.7. The denominator is always 1.
-            Decimal discount =
-                (ageInMonths - (Decimal)ageLow) / (ageHigh - ageLow);
+            Decimal factor =
+                (ageInMonths - ageLow) / (ageHigh - ageLow);
             XParam[] p =
             {
                 new XParamBool("@Sex", sex),
@@ -110,7 +110,7 @@ namespace RaltaDex.DAL.Reference
                     Decimal valLow, valHigh;
                     valLow = Convert.ToDecimal(ds.Tables[0].Rows[0][i], CultureInfo.InvariantCulture);
                     valHigh = Convert.ToDecimal(ds.Tables[0].Rows[1][i], CultureInfo.InvariantCulture);
-                    row[i] = GetInterpolatedValue(valLow, valHigh, discount);
+                    row[i] = GetInterpolatedValue(valLow, valHigh, factor);
                 }
                 // The two source rows are replaced by the single interpolated row, and
                 // AcceptChanges marks it unchanged like a fetched row.
