@@ -29,15 +29,15 @@ Public Partial Class ACMain
         ' runs twice per change.
         AddHandler rbSexMale.CheckedChanged, AddressOf rbMale_CheckedChanged
         AddHandler rbSexFemale.CheckedChanged, AddressOf rbFemale_CheckedChanged
-        AddHandler nudHeight.ValueChanged, AddressOf nudLength_ValueChanged
+        AddHandler nudHeight.ValueChanged, AddressOf nudHeight_ValueChanged
         AddHandler rbMeasuredRecumbent.CheckedChanged, AddressOf rbMeasuredRecumbent_CheckedChanged
         AddHandler nudWeight.ValueChanged, AddressOf nudWeight_ValueChanged
         AddHandler rbOedemaYes.CheckedChanged, AddressOf rbOedemaYes_CheckedChanged
         AddHandler rbOedemaNo.CheckedChanged, AddressOf rbOedemaYes_CheckedChanged
         AddHandler dtpDateOfBirth.ValueChanged, AddressOf dtpDateOfBirth_ValueChanged
-        AddHandler cbDateIsApprox.CheckedChanged, AddressOf cbDateIsApprox_CheckStateChanged
+        AddHandler cbDateIsApprox.CheckedChanged, AddressOf cbDateIsApprox_CheckedChanged
         AddHandler indicatorDisplayPanel.GraphButtonClickedW4A, AddressOf indicatorDisplayPanel_GraphButtonClickedW4A
-        AddHandler indicatorDisplayPanel.GraphButtonClickedLH4A, AddressOf indicatorDisplayPanel_GraphButtonClickedH4A
+        AddHandler indicatorDisplayPanel.GraphButtonClickedLH4A, AddressOf indicatorDisplayPanel_GraphButtonClickedLH4A
         AddHandler indicatorDisplayPanel.GraphButtonClickedBMI4A, AddressOf indicatorDisplayPanel_GraphButtonClickedBMI4A
     End Sub
 #End Region
@@ -133,7 +133,7 @@ Public Partial Class ACMain
         UpdateIndicators()
     End Sub
 
-    Private Sub cbDateIsApprox_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cbDateIsApprox_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' Unchecking leaves the date as it is. Checking also clamps and caches while the flag is
         ' set, so no handler runs, then recomputes once for the new day.
         If cbDateIsApprox.Checked Then
@@ -160,7 +160,7 @@ Public Partial Class ACMain
         UpdateIndicators()
     End Sub
 
-    Private Sub nudLength_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub nudHeight_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
         UpdateIndicators()
     End Sub
 
@@ -185,7 +185,7 @@ Public Partial Class ACMain
         g.ShowDialog()
     End Sub
 
-    Private Sub indicatorDisplayPanel_GraphButtonClickedH4A(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub indicatorDisplayPanel_GraphButtonClickedLH4A(ByVal sender As Object, ByVal e As EventArgs)
         Dim g As New GraphDialog(New AnthropometricResult() {_anthroRes}, 0, Indicator.HeightForAge)
         g.ShowDialog()
     End Sub
@@ -208,9 +208,8 @@ Public Partial Class ACMain
     End Sub
 
     Private Sub RefreshAge()
-        Dim temp As Date = dtpDateOfBirth.Value
         ' The age label uses whole months. For example, 10.9 months is shown as 10.
-        Dim age As Decimal = AnthroComputation.GetAgeInMonths(temp.Date, dtpDateOfVisit.Value.Date)
+        Dim age As Decimal = AnthroComputation.GetAgeInMonths(dtpDateOfBirth.Value.Date, dtpDateOfVisit.Value.Date)
 
         lblAge.Text = Utils.GetLocalizedAgeFromMonths(CInt(Math.Truncate(age)))
 
@@ -242,13 +241,12 @@ Public Partial Class ACMain
         End If
 
         'Let the indicator DisplayPanel show the appropriate indicators
-        Dim ar As AnthropometricResult = AnthroComputation.GetAnthroResult(dtpDateOfBirth.Value.Date, dtpDateOfVisit.Value.Date,
+        ' Stored so the graph buttons show the same result as the panel.
+        _anthroRes = AnthroComputation.GetAnthroResult(dtpDateOfBirth.Value.Date, dtpDateOfVisit.Value.Date,
                                        If(rbSexFemale.Checked, Gender.Female, Gender.Male), nudWeight.Value,
                                        nudHeight.Value, rbMeasuredRecumbent.Checked,
                                        rbOedemaYes.Checked)
-        ' Stored so the graph buttons show the same result as the panel.
-        _anthroRes = ar
-        indicatorDisplayPanel.DisplayResult(ar)
+        indicatorDisplayPanel.DisplayResult(_anthroRes)
     End Sub
 End Class
 End Namespace

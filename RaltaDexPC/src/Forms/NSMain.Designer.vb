@@ -186,7 +186,7 @@ Partial Class NSMain
         Me.clbSurveys.FormattingEnabled = True
         Me.clbSurveys.Name = "clbSurveys"
         AddHandler Me.clbSurveys.SelectedIndexChanged, AddressOf Me.clbSurveys_SelectedIndexChanged
-        AddHandler Me.clbSurveys.DoubleClick, AddressOf Me.cblSurveys_DoubleClick
+        AddHandler Me.clbSurveys.DoubleClick, AddressOf Me.clbSurveys_DoubleClick
         '
         'tsChildren
         '
@@ -245,7 +245,7 @@ Partial Class NSMain
         Me.tsbSurveyViewArchive.Image = Global.RaltaDex.PC.Properties.Resources.Mobile_Toolbar_Archive
         resources.ApplyResources(Me.tsbSurveyViewArchive, "tsbSurveyViewArchive")
         Me.tsbSurveyViewArchive.Name = "tsbSurveyViewArchive"
-        AddHandler Me.tsbSurveyViewArchive.Click, AddressOf Me.tsbChildrenViewArchive_Click
+        AddHandler Me.tsbSurveyViewArchive.Click, AddressOf Me.tsbSurveyViewArchive_Click
         '
         'tsbSurveyRestore
         '
@@ -523,7 +523,7 @@ Partial Class NSMain
         Me.indicatorDisplayPanel.MinimumSize = New System.Drawing.Size(455, 150)
         Me.indicatorDisplayPanel.Name = "indicatorDisplayPanel"
         AddHandler Me.indicatorDisplayPanel.GraphButtonClickedW4A, AddressOf Me.indicatorDisplayPanel_GraphButtonClickedW4A
-        AddHandler Me.indicatorDisplayPanel.GraphButtonClickedLH4A, AddressOf Me.indicatorDisplayPanel_GraphButtonClickedH4A
+        AddHandler Me.indicatorDisplayPanel.GraphButtonClickedLH4A, AddressOf Me.indicatorDisplayPanel_GraphButtonClickedLH4A
         AddHandler Me.indicatorDisplayPanel.GraphButtonClickedBMI4A, AddressOf Me.indicatorDisplayPanel_GraphButtonClickedBMI4A
         '
         'tsRecords
@@ -845,7 +845,7 @@ Partial Class NSMain
         '
         Me.miViewArchive.Name = "miViewArchive"
         resources.ApplyResources(Me.miViewArchive, "miViewArchive")
-        AddHandler Me.miViewArchive.Click, AddressOf Me.tsbChildrenViewArchive_Click
+        AddHandler Me.miViewArchive.Click, AddressOf Me.tsbSurveyViewArchive_Click
         '
         'toolStripSeparator6
         '
@@ -856,7 +856,7 @@ Partial Class NSMain
         '
         Me.miSurveyImport.Name = "miSurveyImport"
         resources.ApplyResources(Me.miSurveyImport, "miSurveyImport")
-        AddHandler Me.miSurveyImport.Click, AddressOf Me.importFromFileToolStripMenuItem_Click
+        AddHandler Me.miSurveyImport.Click, AddressOf Me.miSurveyImport_Click
         '
         'miSurveyExport
         '

@@ -400,7 +400,7 @@ Namespace Forms
             dialog.ShowDialog()
         End Sub
 
-        Private Sub indicatorDisplayPanel_GraphButtonClickedH4A(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub indicatorDisplayPanel_GraphButtonClickedLH4A(ByVal sender As Object, ByVal e As EventArgs)
             Dim dialog As New GraphDialog(Me._currentSurvey, Me._currentRecord, Indicator.HeightForAge)
             dialog.ShowDialog()
         End Sub

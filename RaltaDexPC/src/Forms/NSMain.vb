@@ -10,7 +10,6 @@ Imports RaltaDex.BLL
 Imports NPlot
 Imports RaltaDex.BLL.Core
 Imports RaltaDex.BLL.Core.Data
-Imports RaltaDex.BLL.Tools.Calculation
 Imports RaltaDex.BLL.Tools
 Imports RaltaDex.BLL.Tools.ImportExport
 
@@ -319,7 +318,7 @@ Namespace Forms
 		''' <summary>
 		''' Imports surveys from file.
 		''' </summary>
-		Private Sub importFromFileToolStripMenuItem_Click(ByVal sender As Object, _
+		Private Sub miSurveyImport_Click(ByVal sender As Object, _
 		 ByVal e As EventArgs)
 			If Me.AskForSave() = System.Windows.Forms.DialogResult.Cancel Then
 				Exit Sub
@@ -510,7 +509,7 @@ Namespace Forms
 		''' Calls the existing import function
 		''' </summary>
 		Private Sub tsbSurveyImport_Click(ByVal sender As Object, ByVal e As EventArgs)
-			importFromFileToolStripMenuItem_Click(Me.tsbSurveyImport, EventArgs.Empty)
+			miSurveyImport_Click(Me.tsbSurveyImport, EventArgs.Empty)
 		End Sub
 
 		''' <summary>
@@ -614,7 +613,7 @@ Namespace Forms
 		''' <summary>
 		''' Reloads the details panel when a double click is made.
 		''' </summary>
-		Private Sub cblSurveys_DoubleClick(ByVal sender As Object, _
+		Private Sub clbSurveys_DoubleClick(ByVal sender As Object, _
 			ByVal e As EventArgs)
 			Me.RefreshUI()
 		End Sub
@@ -622,7 +621,7 @@ Namespace Forms
 		''' <summary>
 		''' Displays the archived surveys instead. 
 		''' </summary>
-		Private Sub tsbChildrenViewArchive_Click(ByVal sender As Object, _
+		Private Sub tsbSurveyViewArchive_Click(ByVal sender As Object, _
 			ByVal e As EventArgs)
 			Me.lblSurveyList.Text = Resources.Texts.NSMain_ArchivedSurveys
 			Me.LoadSurveyList(True)
