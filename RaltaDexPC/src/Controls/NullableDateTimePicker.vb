@@ -161,16 +161,12 @@ Namespace Controls
             Select Case Me._format
                 Case DateTimePickerFormat.Long
                     Me.FormatAsString = dateTimeFormat.LongDatePattern
-                    Exit Select
                 Case DateTimePickerFormat.[Short]
                     Me.FormatAsString = dateTimeFormat.ShortDatePattern
-                    Exit Select
                 Case DateTimePickerFormat.Time
                     Me.FormatAsString = dateTimeFormat.ShortTimePattern
-                    Exit Select
                 Case DateTimePickerFormat.Custom
                     Me.FormatAsString = Me.CustomFormat
-                    Exit Select
             End Select
         End Sub
 

@@ -665,24 +665,24 @@ Partial Public Class GraphDialog
             If (i = _currentResultIndex) Then
                 vline.Pen.Color = _CURPOINTLINECOLOR
 
-                Dim tempStr As New System.Text.StringBuilder()
-                tempStr.Append(vbNewLine)
+                Dim legendText As New System.Text.StringBuilder()
+                legendText.Append(vbNewLine)
 
                 ' 30.4375 is days per average month (365.25 / 12): 365 days give 11.99, which
                 ' rounds to 12 months. A zero age in days leaves the age out.
                 If (anthroResult.AgeInDays > 0) Then
-                    tempStr.AppendFormat("{0}, ", Utils.GetLocalizedAgeFromMonths(CInt(anthroResult.AgeInDays / 30.4375D)))
+                    legendText.AppendFormat("{0}, ", Utils.GetLocalizedAgeFromMonths(CInt(anthroResult.AgeInDays / 30.4375D)))
                 End If
 
                 If (_currentDisplay = GraphDisplayType.ZScore) Then
-                    tempStr.AppendFormat("{0}: {1}", Resources.Texts._Label_zScore, anthroResult.GetZScore(_currentIndicator).ToString("N2"))
+                    legendText.AppendFormat("{0}: {1}", Resources.Texts._Label_zScore, anthroResult.GetZScore(_currentIndicator).ToString("N2"))
                 Else
                     Dim percValue As Decimal = anthroResult.GetPercentile(_currentIndicator)
                     ' Decimal.MinValue marks a missing percentile, which is shown as the N/A text.
-                    tempStr.AppendFormat("{0}: {1}", Resources.Texts._Label_Percentile, If(percValue = Decimal.MinValue, Resources.Texts._Value_NA, percValue.ToString("N1")))
+                    legendText.AppendFormat("{0}: {1}", Resources.Texts._Label_Percentile, If(percValue = Decimal.MinValue, Resources.Texts._Value_NA, percValue.ToString("N1")))
                 End If
 
-                vline.Label = tempStr.ToString()
+                vline.Label = legendText.ToString()
                 vline.ShowInLegend = True
             Else
                 vline.Pen.Color = _OTHERPOINTLINECOLOR

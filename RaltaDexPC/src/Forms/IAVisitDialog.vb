@@ -15,13 +15,12 @@ Namespace Forms
 
             ' This call is required by the Windows Form Designer.
             InitializeComponent()
-            ' These ranges replace the ones set in InitializeComponent, so they must follow it.
-            ' Decimal(9, 0, 0, False, 1) is 9 × 10^-1 = 0.9, giving weight 0.9–275 and length
-            ' 38–230.
-            Me.nudWeight.Minimum = New Decimal(9, 0, 0, False, 1)
-            Me.nudWeight.Maximum = New Decimal(275)
-            Me.nudLength.Minimum = New Decimal(38)
-            Me.nudLength.Maximum = New Decimal(230)
+            ' These ranges replace the ones set in InitializeComponent, so they must follow it:
+            ' weight 0.9–275 and length 38–230.
+            Me.nudWeight.Minimum = 0.9D
+            Me.nudWeight.Maximum = 275D
+            Me.nudLength.Minimum = 38D
+            Me.nudLength.Maximum = 230D
 
             ' Add any initialization after the InitializeComponent() call.
             _currentChild = c

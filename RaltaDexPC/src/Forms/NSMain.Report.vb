@@ -212,7 +212,7 @@ Namespace Forms
         Private Function GetMELVADEXReport(sex As Gender, byCluster As Boolean) As String
 
             Dim reportData As New List(Of List(Of AnalysisResult))
-            Dim pctDOE As Integer() = {0, 1, 2}
+            Dim indicatorValues As Integer() = {0, 1, 2}
             ' Rebuilt from the survey options' XML. Its AgeGroups is replaced with the stage
             ' bounds, while the survey age-group rows read _currentSurvey.Options directly.
             Dim distribCurveOptions As New SurveyOptions(_currentSurvey.Options.GetXML())
@@ -224,54 +224,53 @@ Namespace Forms
             ' stage bounds give four stage rows.
             Dim stdMaxBound As Integer = distribCurveOptions.AgeGroups.Length - 1
 
-            For intervalIndex As Integer = 0 To pctDOE.Length - 1
+            For indicatorIndex As Integer = 0 To indicatorValues.Length - 1
                 'Create a table for the current indicator
-                Dim anInt As Integer = pctDOE(intervalIndex)
-                ' Turns the integer into an Indicator by its name. The order of pctDOE fixes the
-                ' column groups: index 0 fills the W4A columns, 1 the height columns and 2 the BMI
-                ' columns.
-                Dim actInt As Indicator = CType([Enum].Parse(GetType(Indicator), [Enum].GetName(GetType(Indicator), anInt)), Indicator)
+                Dim indicatorValue As Integer = indicatorValues(indicatorIndex)
+                ' The order of indicatorValues fixes the column groups: index 0 fills the W4A
+                ' columns, 1 the height columns and 2 the BMI columns.
+                Dim tableIndicator As Indicator = CType(indicatorValue, Indicator)
 
                 Dim data As New List(Of AnalysisResult)()
                 If byCluster Then
                     ' Prevalences for whole survey
-                    data.Add(AnthroAnalysis.ComputePrevalences(AnthroAnalysis.GetFilteredRecords(_currentSurvey, -1, True).ToArray(), True, actInt, _currentSurvey.Options, NSAnalysisType.GDB, True, False))
+                    data.Add(AnthroAnalysis.ComputePrevalences(AnthroAnalysis.GetFilteredRecords(_currentSurvey, -1, True).ToArray(), True, tableIndicator, _currentSurvey.Options, NSAnalysisType.GDB, True, False))
                     ' Clusters
-                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByCluster(_currentSurvey.Options, _currentSurvey.Records.ToArray(), actInt, NSAnalysisType.GDB))
+                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByCluster(_currentSurvey.Options, _currentSurvey.Records.ToArray(), tableIndicator, NSAnalysisType.GDB))
                 ElseIf sex <> -1 Then
-                    data.Add(AnthroAnalysis.ComputePrevalences(AnthroAnalysis.GetFilteredRecords(_currentSurvey, sex, False).ToArray(), True, actInt, _currentSurvey.Options, NSAnalysisType.GDB, False, False))
-                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroupsAndSex(distribCurveOptions, _currentSurvey.Records.ToArray(), actInt, NSAnalysisType.GDB, sex, False))
-                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroupsAndSex(_currentSurvey.Options, _currentSurvey.Records.ToArray(), actInt, NSAnalysisType.GDB, sex, False))
+                    data.Add(AnthroAnalysis.ComputePrevalences(AnthroAnalysis.GetFilteredRecords(_currentSurvey, sex, False).ToArray(), True, tableIndicator, _currentSurvey.Options, NSAnalysisType.GDB, False, False))
+                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroupsAndSex(distribCurveOptions, _currentSurvey.Records.ToArray(), tableIndicator, NSAnalysisType.GDB, sex, False))
+                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroupsAndSex(_currentSurvey.Options, _currentSurvey.Records.ToArray(), tableIndicator, NSAnalysisType.GDB, sex, False))
                 Else
                     ' Prevalences for whole survey
-                    data.Add(AnthroAnalysis.ComputePrevalences(AnthroAnalysis.GetFilteredRecords(_currentSurvey, sex, False).ToArray(), True, actInt, _currentSurvey.Options, NSAnalysisType.GDB, False, False))
+                    data.Add(AnthroAnalysis.ComputePrevalences(AnthroAnalysis.GetFilteredRecords(_currentSurvey, sex, False).ToArray(), True, tableIndicator, _currentSurvey.Options, NSAnalysisType.GDB, False, False))
 
                     ' Stages
-                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroups(distribCurveOptions, _currentSurvey.Records.ToArray(), actInt, NSAnalysisType.GDB, False))
+                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroups(distribCurveOptions, _currentSurvey.Records.ToArray(), tableIndicator, NSAnalysisType.GDB, False))
                     ' Survey age groups
-                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroups(_currentSurvey.Options, _currentSurvey.Records.ToArray(), actInt, NSAnalysisType.GDB, False))
+                    data.AddRange(AnthroAnalysis.GetPrevalencesValuesByAgeGroups(_currentSurvey.Options, _currentSurvey.Records.ToArray(), tableIndicator, NSAnalysisType.GDB, False))
                 End If
 
                 reportData.Add(data)
             Next
 
             Dim report As New StringBuilder()
-            Dim tmpData As String
-            tmpData = _GDBREPORT_BLOCKHEADER1
+            Dim headerLine As String
+            headerLine = _GDBREPORT_BLOCKHEADER1
             ' In the cluster view, the first column is headed by the cluster label and the years
             ' and months titles are blank.
-            tmpData = tmpData.Replace("##AGEGROUPS##", If(byCluster, Resources.Texts._Label_Cluster, Resources.Texts._Reports_AgeGroups))
-            tmpData = tmpData.Replace("##N##", Resources.Texts._Reports_Nb)
-            tmpData = tmpData.Replace("##W4A##", Resources.Texts._Label_W4A)
-            tmpData = tmpData.Replace("##H4A##", Resources.Texts._Label_LH4A)
-            tmpData = tmpData.Replace("##BMI4A##", Resources.Texts._Label_BMI4A)
-            report.AppendLine(tmpData)
+            headerLine = headerLine.Replace("##AGEGROUPS##", If(byCluster, Resources.Texts._Label_Cluster, Resources.Texts._Reports_AgeGroups))
+            headerLine = headerLine.Replace("##N##", Resources.Texts._Reports_Nb)
+            headerLine = headerLine.Replace("##W4A##", Resources.Texts._Label_W4A)
+            headerLine = headerLine.Replace("##H4A##", Resources.Texts._Label_LH4A)
+            headerLine = headerLine.Replace("##BMI4A##", Resources.Texts._Label_BMI4A)
+            report.AppendLine(headerLine)
 
-            tmpData = _GDBREPORT_BLOCKHEADER2.Replace("##SD##", Resources.Texts._Reports_SD)
-            tmpData = tmpData.Replace("##YEARS##", If(byCluster, String.Empty, Resources.Texts._Reports_Years))
-            tmpData = tmpData.Replace("##MONTHS##", If(byCluster, String.Empty, Resources.Texts._Reports_Months))
-            tmpData = tmpData.Replace("##MEAN##", Resources.Texts._Reports_Mean)
-            report.AppendLine(tmpData)
+            headerLine = _GDBREPORT_BLOCKHEADER2.Replace("##SD##", Resources.Texts._Reports_SD)
+            headerLine = headerLine.Replace("##YEARS##", If(byCluster, String.Empty, Resources.Texts._Reports_Years))
+            headerLine = headerLine.Replace("##MONTHS##", If(byCluster, String.Empty, Resources.Texts._Reports_Months))
+            headerLine = headerLine.Replace("##MEAN##", Resources.Texts._Reports_Mean)
+            report.AppendLine(headerLine)
 
             'Column 1 resumes the whole survey
             Dim column1 As String = String.Empty

@@ -103,7 +103,7 @@ Namespace Forms
 
 #Region "By Age Group"
 
-            Dim prevTotalsByAgeFEMALE As AnalysisResult() = Nothing
+            Dim prevTotalsByAgeSlice As AnalysisResult() = Nothing
             Dim prevTotalsByAge As AnalysisResult()
 
             ' This is a new SurveyOptions built from the current options' XML, so setting
@@ -115,22 +115,22 @@ Namespace Forms
             If byCluster Then
                 prevTotalsByAge = AnthroAnalysis.GetPrevalencesValuesByCluster(_currentSurvey.Options, _currentSurvey.Records.ToArray(), ind, aType)
             ElseIf sex <> CType(-1, Gender) Then
-                prevTotalsByAgeFEMALE = AnthroAnalysis.GetPrevalencesValuesByAgeGroupsAndSex(surveyOptions, _currentSurvey.Records.ToArray(), ind, aType, sex, improvedClusterAnalysis)
+                prevTotalsByAgeSlice = AnthroAnalysis.GetPrevalencesValuesByAgeGroupsAndSex(surveyOptions, _currentSurvey.Records.ToArray(), ind, aType, sex, improvedClusterAnalysis)
                 prevTotalsByAge = AnthroAnalysis.GetPrevalencesValuesByAgeGroupsAndSex(_currentSurvey.Options, _currentSurvey.Records.ToArray(), ind, aType, sex, improvedClusterAnalysis)
             Else
-                prevTotalsByAgeFEMALE = AnthroAnalysis.GetPrevalencesValuesByAgeGroups(surveyOptions, _currentSurvey.Records.ToArray(), ind, aType, improvedClusterAnalysis)
+                prevTotalsByAgeSlice = AnthroAnalysis.GetPrevalencesValuesByAgeGroups(surveyOptions, _currentSurvey.Records.ToArray(), ind, aType, improvedClusterAnalysis)
                 prevTotalsByAge = AnthroAnalysis.GetPrevalencesValuesByAgeGroups(_currentSurvey.Options, _currentSurvey.Records.ToArray(), ind, aType, improvedClusterAnalysis)
             End If
-            Dim i3 As Integer = 0
+            Dim groupIndex As Integer = 0
             ' This is Nothing only in the cluster case. Otherwise it holds results computed over
             ' _AGESLICEDTOTALGROUPS, and those rows are written before the rows for the survey's
             ' own age groups.
-            If Not prevTotalsByAgeFEMALE Is Nothing Then
-                For Each t As AnalysisResult In prevTotalsByAgeFEMALE
-                    ' i3 walks the boundaries in step with the results. Each result needs a
-                    ' following boundary at i3 + 1, so AgeGroups must hold one more entry than
+            If Not prevTotalsByAgeSlice Is Nothing Then
+                For Each t As AnalysisResult In prevTotalsByAgeSlice
+                    ' groupIndex walks the boundaries in step with the results. Each result needs a
+                    ' following boundary at groupIndex + 1, so AgeGroups must hold one more entry than
                     ' there are results.
-                    Dim ageStartMonths As Integer = surveyOptions.AgeGroups(i3)
+                    Dim ageStartMonths As Integer = surveyOptions.AgeGroups(groupIndex)
 
                     ' A group with no children, or a Weight group starting below 11 or above 108
                     ' months, gets a row with only its label, its range and one empty cell.
@@ -141,16 +141,16 @@ Namespace Forms
                         ' labels them (0-1) and (1-2).
                         strBuild.AppendFormat("{0}" & vbTab & "({1}-{2})" & vbTab & "{3}" & vbCrLf, _
                         String.Format("{0} ({1}-{2})", Resources.Texts._Reports_Total, _
-                        surveyOptions.AgeGroups(i3) \ 12, _
-                        If(i3 = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(i3 + 1), surveyOptions.AgeGroups(i3 + 1) - 1) \ 12), _
-                        surveyOptions.AgeGroups(i3), If(i3 = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(i3 + 1), surveyOptions.AgeGroups(i3 + 1) - 1), _
+                        surveyOptions.AgeGroups(groupIndex) \ 12, _
+                        If(groupIndex = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(groupIndex + 1), surveyOptions.AgeGroups(groupIndex + 1) - 1) \ 12), _
+                        surveyOptions.AgeGroups(groupIndex), If(groupIndex = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(groupIndex + 1), surveyOptions.AgeGroups(groupIndex + 1) - 1), _
                         String.Empty)
                     ElseIf AnthroAnalysis.ComputeOnlyNegative(ind) Then
                         strBuild.AppendFormat("{0}" & vbTab & "({1}-{2})" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbTab & "{9}" & vbCrLf, _
                         String.Format("{0} ({1}-{2})", Resources.Texts._Reports_Total, _
-                        surveyOptions.AgeGroups(i3) \ 12, _
-                        If(i3 = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(i3 + 1), surveyOptions.AgeGroups(i3 + 1) - 1) \ 12), _
-                        surveyOptions.AgeGroups(i3), If(i3 = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(i3 + 1), surveyOptions.AgeGroups(i3 + 1) - 1), _
+                        surveyOptions.AgeGroups(groupIndex) \ 12, _
+                        If(groupIndex = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(groupIndex + 1), surveyOptions.AgeGroups(groupIndex + 1) - 1) \ 12), _
+                        surveyOptions.AgeGroups(groupIndex), If(groupIndex = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(groupIndex + 1), surveyOptions.AgeGroups(groupIndex + 1) - 1), _
                         AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
                         t.SD3Neg, CIToString(t.SD3NegLowCI, t.SD3NegHighCI), _
                         t.SD2Neg, CIToString(t.SD2NegLowCI, t.SD2NegHighCI), _
@@ -159,9 +159,9 @@ Namespace Forms
                     Else
                         strBuild.AppendFormat("{0}" & vbTab & "({1}-{2})" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbTab & "{9}" & vbTab & "{10}" & vbTab & "{11}" & vbTab & "{12}" & vbTab & "{13}" & vbTab & "{14}" & vbTab & "{15}" & vbCrLf, _
                         String.Format("{0} ({1}-{2})", Resources.Texts._Reports_Total, _
-                        surveyOptions.AgeGroups(i3) \ 12, _
-                        If(i3 = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(i3 + 1), surveyOptions.AgeGroups(i3 + 1) - 1) \ 12), _
-                        surveyOptions.AgeGroups(i3), If(i3 = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(i3 + 1), surveyOptions.AgeGroups(i3 + 1) - 1), _
+                        surveyOptions.AgeGroups(groupIndex) \ 12, _
+                        If(groupIndex = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(groupIndex + 1), surveyOptions.AgeGroups(groupIndex + 1) - 1) \ 12), _
+                        surveyOptions.AgeGroups(groupIndex), If(groupIndex = surveyOptions.AgeGroups.Length - 2, surveyOptions.AgeGroups(groupIndex + 1), surveyOptions.AgeGroups(groupIndex + 1) - 1), _
                         AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
                         t.SD3Neg, CIToString(t.SD3NegLowCI, t.SD3NegHighCI), _
                         t.SD2Neg, CIToString(t.SD2NegLowCI, t.SD2NegHighCI), _
@@ -171,25 +171,25 @@ Namespace Forms
                         Round2(t.PopMean), Round2(t.PopSD))
 
                     End If
-                    i3 += 1
+                    groupIndex += 1
                 Next t
             End If
-            i3 = 0
-            ' In the cluster case i3 indexes AnthroAnalysis.ClusterNumbers in the same order as
+            groupIndex = 0
+            ' In the cluster case groupIndex indexes AnthroAnalysis.ClusterNumbers in the same order as
             ' the results, and no age group is read.
             For Each t As AnalysisResult In prevTotalsByAge
-                Dim ageMonthsStart As Integer = If(byCluster, 0, _currentSurvey.Options.AgeGroups(i3))
+                Dim ageMonthsStart As Integer = If(byCluster, 0, _currentSurvey.Options.AgeGroups(groupIndex))
 
                 If Not byCluster Then
                     If t.PopCount = 0 OrElse (ind = Indicator.WeightForAge AndAlso (ageMonthsStart < (11 * 1 + 0) OrElse ageMonthsStart > (10 * 10 + 8))) Then
                         strBuild.AppendFormat("{0}" & vbTab & "({1}-{2})" & vbTab & "{3}" & vbCrLf, _
-                        _currentSurvey.Options.AgeGroups(i3) \ 12, _
-                        _currentSurvey.Options.AgeGroups(i3), If(i3 = _currentSurvey.Options.AgeGroups.Length - 2, _currentSurvey.Options.AgeGroups(i3 + 1), _currentSurvey.Options.AgeGroups(i3 + 1) - 1), _
+                        _currentSurvey.Options.AgeGroups(groupIndex) \ 12, _
+                        _currentSurvey.Options.AgeGroups(groupIndex), If(groupIndex = _currentSurvey.Options.AgeGroups.Length - 2, _currentSurvey.Options.AgeGroups(groupIndex + 1), _currentSurvey.Options.AgeGroups(groupIndex + 1) - 1), _
                         String.Empty)
                     ElseIf AnthroAnalysis.ComputeOnlyNegative(ind) Then
                         strBuild.AppendFormat("{0}" & vbTab & "({1}-{2})" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbTab & "{9}" & vbCrLf, _
-                        _currentSurvey.Options.AgeGroups(i3) \ 12, _
-                        _currentSurvey.Options.AgeGroups(i3), If(i3 = _currentSurvey.Options.AgeGroups.Length - 2, _currentSurvey.Options.AgeGroups(i3 + 1), _currentSurvey.Options.AgeGroups(i3 + 1) - 1), _
+                        _currentSurvey.Options.AgeGroups(groupIndex) \ 12, _
+                        _currentSurvey.Options.AgeGroups(groupIndex), If(groupIndex = _currentSurvey.Options.AgeGroups.Length - 2, _currentSurvey.Options.AgeGroups(groupIndex + 1), _currentSurvey.Options.AgeGroups(groupIndex + 1) - 1), _
                         AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
                         t.SD3Neg, CIToString(t.SD3NegLowCI, t.SD3NegHighCI), _
                         t.SD2Neg, CIToString(t.SD2NegLowCI, t.SD2NegHighCI), _
@@ -197,8 +197,8 @@ Namespace Forms
 
                     Else
                         strBuild.AppendFormat("{0}" & vbTab & "({1}-{2})" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbTab & "{9}" & vbTab & "{10}" & vbTab & "{11}" & vbTab & "{12}" & vbTab & "{13}" & vbTab & "{14}" & vbTab & "{15}" & vbCrLf, _
-                        _currentSurvey.Options.AgeGroups(i3) \ 12, _
-                        _currentSurvey.Options.AgeGroups(i3), If(i3 = _currentSurvey.Options.AgeGroups.Length - 2, _currentSurvey.Options.AgeGroups(i3 + 1), _currentSurvey.Options.AgeGroups(i3 + 1) - 1), _
+                        _currentSurvey.Options.AgeGroups(groupIndex) \ 12, _
+                        _currentSurvey.Options.AgeGroups(groupIndex), If(groupIndex = _currentSurvey.Options.AgeGroups.Length - 2, _currentSurvey.Options.AgeGroups(groupIndex + 1), _currentSurvey.Options.AgeGroups(groupIndex + 1) - 1), _
                         AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
                         t.SD3Neg, CIToString(t.SD3NegLowCI, t.SD3NegHighCI), _
                         t.SD2Neg, CIToString(t.SD2NegLowCI, t.SD2NegHighCI), _
@@ -213,14 +213,14 @@ Namespace Forms
                         ' The cluster number goes in the first column, and the double tab leaves
                         ' the age-range column empty.
                         strBuild.AppendFormat("{0}{1}" & vbTab & vbTab & "{2}" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbCrLf, _
-                        String.Empty, AnthroAnalysis.ClusterNumbers(i3), AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
+                        String.Empty, AnthroAnalysis.ClusterNumbers(groupIndex), AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
                         t.SD3Neg, CIToString(t.SD3NegLowCI, t.SD3NegHighCI), _
                         t.SD2Neg, CIToString(t.SD2NegLowCI, t.SD2NegHighCI), _
                         Round2(t.PopMean), Round2(t.PopSD))
 
                     Else
                         strBuild.AppendFormat("{0}{1}" & vbTab & vbTab & "{2}" & vbTab & "{3}" & vbTab & "{4}" & vbTab & "{5}" & vbTab & "{6}" & vbTab & "{7}" & vbTab & "{8}" & vbTab & "{9}" & vbTab & "{10}" & vbTab & "{11}" & vbTab & "{12}" & vbTab & "{13}" & vbTab & "{14}" & vbCrLf, _
-                        String.Empty, AnthroAnalysis.ClusterNumbers(i3), AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
+                        String.Empty, AnthroAnalysis.ClusterNumbers(groupIndex), AnthroComputation.Round(t.PopCount + t.PopOedemaCount, 0), _
                         t.SD3Neg, CIToString(t.SD3NegLowCI, t.SD3NegHighCI), _
                         t.SD2Neg, CIToString(t.SD2NegLowCI, t.SD2NegHighCI), _
                         t.SD1, CIToString(t.SD1LowCI, t.SD1HighCI), _
@@ -231,7 +231,7 @@ Namespace Forms
                     End If
                 End If
 
-                i3 += 1
+                groupIndex += 1
             Next t
 #End Region
             Return strBuild.ToString()
@@ -269,7 +269,7 @@ Namespace Forms
             ' negative and would otherwise print "(-, -)". So -200 in either bound gives "(., .)",
             ' any other negative bound gives "(-, -)", and only two non-negative bounds print as
             ' percentages.
-            If ciLow = CDec(-200) OrElse ciHigh = CDec(-200) Then
+            If ciLow = -200 OrElse ciHigh = -200 Then
                 Return "(., .)"
             End If
             If ciLow < 0 OrElse ciHigh < 0 Then

@@ -90,11 +90,11 @@ Namespace Forms
         End Sub
 
         Private Sub nudAgeGroup_ValueChanged(sender As Object, e As EventArgs)
-            Dim seleced As NumericUpDownX = DirectCast(sender, NumericUpDownX)
+            Dim selected As NumericUpDownX = DirectCast(sender, NumericUpDownX)
 
-            UpdateUpperLimitNUD(seleced)
-            UpdateLowerLimitNUD(seleced)
-            LeaveNUD(seleced)
+            UpdateUpperLimitNUD(selected)
+            UpdateLowerLimitNUD(selected)
+            LeaveNUD(selected)
         End Sub
 
         Private Sub nudAge_GroupLeave(sender As Object, e As EventArgs)

@@ -45,14 +45,13 @@ Namespace Global.NPlot
         ''' <param name="xAxis">reference to xAxis in use.</param>
         ''' <param name="yAxis">reference to yAxis in use.</param>
         Public Sub Draw(ByVal g As System.Drawing.Graphics, ByVal xAxis As NPlot.PhysicalAxis, ByVal yAxis As NPlot.PhysicalAxis) Implements NPlot.IDrawable.Draw
-            Dim xTemp As PointF = xAxis.WorldToPhysical(x_, True)
-            Dim yTemp As PointF = yAxis.WorldToPhysical(y_, True)
+            Dim xPhysical As PointF = xAxis.WorldToPhysical(x_, True)
+            Dim yPhysical As PointF = yAxis.WorldToPhysical(y_, True)
             ' Each axis maps only its own coordinate, so X is taken from the x-axis result and Y
             ' from the y-axis result.
-            Dim t As PointF = New PointF(xTemp.X, yTemp.Y)
             ' Truncates toward zero rather than rounding, so a physical X of 12.7 lands on pixel
             ' 12.
-            marker_.Draw(g, CInt(Math.Truncate(t.X)), CInt(Math.Truncate(t.Y)))
+            marker_.Draw(g, CInt(Math.Truncate(xPhysical.X)), CInt(Math.Truncate(yPhysical.Y)))
         End Sub
 #End Region
 
