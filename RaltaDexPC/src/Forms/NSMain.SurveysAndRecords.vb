@@ -276,9 +276,9 @@ Namespace Forms
                                  Else
                                      order = Collections.Comparer.Default.Compare(x, y)
                                  End If
-                                 Return If(Me._sOrder = SortOrder.Descending, -order, order)
+                                 Return If(Me._sortOrder = SortOrder.Descending, -order, order)
                              End Function))
-            Me.dgvRecords.Columns(Me._sortedColumn).HeaderCell.SortGlyphDirection = Me._sOrder
+            Me.dgvRecords.Columns(Me._sortedColumn).HeaderCell.SortGlyphDirection = Me._sortOrder
         End Sub
 
         ''' <summary>
@@ -288,7 +288,7 @@ Namespace Forms
             If Me._sortedColumn >= 0 Then
                 Me.dgvRecords.Columns(Me._sortedColumn).HeaderCell.SortGlyphDirection = SortOrder.None
             End If
-            Me._sOrder = If(Me._sortedColumn = e.ColumnIndex AndAlso Me._sOrder = SortOrder.Ascending, _
+            Me._sortOrder = If(Me._sortedColumn = e.ColumnIndex AndAlso Me._sortOrder = SortOrder.Ascending, _
               SortOrder.Descending, SortOrder.Ascending)
             Me._sortedColumn = e.ColumnIndex
             Me.SortRecords(Me.dgvRecords.RowCount)

@@ -111,7 +111,7 @@ Namespace Forms
 		Private _zCellDefaultStyle As DataGridViewCellStyle
 		Private _suspendEvents As Boolean
 		Private _isArchive As Boolean
-		Private _sOrder As SortOrder
+		Private _sortOrder As SortOrder
 		Private _addDataStructure As New Dictionary(Of String, VariableDescriptor)
 
 		''' <summary>
